@@ -14,6 +14,144 @@ Public Structure stuState
     Public curLinkInternet As Boolean
 End Structure
 
+'联系人信息
+Public Structure stuMangeInfo
+    Public mID As Integer
+    Public mName As String
+    Public mTitle As String
+    Public mPart As String
+    Public mCompany As String
+    Public mCoAddr As String
+    Public mCity As String
+    Public mProvince As String
+    Public mPostCode As String
+    Public mRemark As String
+    Public mImportance As Integer
+    Public mWWW As String
+    Public mQQCode As String
+    Public mEmail As String
+    Public mMsn As String
+    Public mCoWWW As String
+    Public mWriteCardPhone As String
+    Public mHomePhone As String
+    Public mMobilePhoneMain As String
+    Public mMobilePhone As String
+    Public mCoPhoneMain As String
+    Public mCoPhone As String
+    Public mFax As String
+
+    Public Sub Init()
+        mID = -1
+        mName = "" : mTitle = "" : mPart = "" : mCompany = "" : mCoAddr = ""
+        mCity = "" : mProvince = "" : mPostCode = "" : mRemark = ""
+        mWWW = "" : mQQCode = "" : mEmail = "" : mMsn = "" : mCoWWW = ""
+        mWriteCardPhone = "" : mHomePhone = "" : mMobilePhoneMain = "" : mMobilePhone = ""
+        mCoPhoneMain = "" : mCoPhone = "" : mFax = ""
+        mImportance = 3
+    End Sub
+End Structure
+
+'图片信息
+Public Structure stuPicShow
+    Public mID As Integer
+    Public mPath As String
+    Public mTime As DateTime
+    Public mRemark As String
+    Public mPicTypeID As Integer
+    Public mMangeID As Integer
+    Public mName As String
+
+    Public Sub Init()
+        mID = -1
+        mPath = "" : mRemark = "" : mName = ""
+        mTime = Now
+        mPicTypeID = 0 : mMangeID = 0
+    End Sub
+End Structure
+
+'提醒信息
+Public Structure stuAwake
+    Public mID As Integer
+    Public mTime As DateTime
+    Public mItem As String
+    Public mAwakeInLine As Boolean
+    Public mAwakeInMes As Boolean
+    Public mAwakeSuccess As Boolean
+
+    Public Sub Init()
+        mID = -1
+        mTime = Now
+        mItem = ""
+        mAwakeInLine = False : mAwakeInMes = False : mAwakeSuccess = False
+    End Sub
+End Structure
+
+'电话信息
+Public Structure stuPhone
+    Public mID As Integer
+    Public mName As String
+    Public mPhone As String
+    Public mWrite As Boolean
+    Public mMangeID As Integer
+    Public mType As EnumRelation
+
+    Public Sub Init()
+        mID = -1
+        mName = "" : mPhone = ""
+        mWrite = False
+        mMangeID = 0
+        mType = 0
+    End Sub
+End Structure
+
+'短信信息
+Public Structure stuMes
+    Public mID As Integer
+    Public mItem As String
+    Public mTime As DateTime
+    Public mType As Integer
+    Public mPhone As String
+    Public mWrite As Boolean
+
+    Public Sub Init()
+        mID = -1
+        mItem = "" : mPhone = ""
+        mTime = Now
+        mType = 0
+        mWrite = False
+    End Sub
+End Structure
+
+'工作事务
+Public Structure stuAffair
+    Public mID As Integer
+    Public mTime As DateTime
+    Public mItem As String
+    Public mStutaus As String
+    Public mName As String
+    Public mCoName As String
+    Public mMangeID As Integer
+
+    Public Sub Init()
+        mID = -1
+        mTime = Now
+        mItem = "" : mStutaus = "" : mName = "" : mCoName = ""
+        mMangeID = 0
+    End Sub
+End Structure
+
+'短消息时间 (Win32 SYSTEMTIME)
+Public Structure SYSTEMTIME
+    Public wYear As Short
+    Public wMonth As Short
+    Public wDayOfWeek As Short
+    Public wDay As Short
+    Public wHour As Short
+    Public wMinute As Short
+    Public wSecond As Short
+    Public wMilliseconds As Short
+End Structure
+
 '系统的参数
 <Serializable()> Public Structure stuSystemPara
     Public curMesGateWay As String

@@ -743,6 +743,119 @@ Partial Public Class OperateHeadSet
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
     End Sub
 
+    Private Sub WriteCardMes()
+        ' Writes every Msg row with colIsWrite True to the card's SMS store, one slot per row by
+        ' position, and blanks the slots after the last row. The library has no SMS flush.
+        Dim lngResult As Integer
+        Dim mFileCtx As FT_FILE_CTX = New FT_FILE_CTX
+        Dim mPhone As String
+
+        BeginInvoke(_SetStatusBarProgress, New Object() {0})
+        BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.写短信})
+        If mblnInitSuccess = False Then
+            BeginInvoke(_FinishedCard)
+            Exit Sub
+        End If
+
+        Dim mIsConnect As Integer = 0
+        _mCtx.dwSize = Marshal.SizeOf(_mCtx)
+        Try
+            lngResult = FTSIM_Connect(_mCtx)
+        Catch mExp As Exception
+            BeginInvoke(_FinishedCard)
+            Exit Sub
+        End Try
+        Select Case lngResult
+            Case FE_SUCCESS
+                mIsConnect += 1
+            Case FE_INIT
+                MessageBox.Show("初始化卡失败", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Case FE_NO_CARD
+                MessageBox.Show("读卡器无卡，请插入SIM", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Case FE_READER_INUSE
+                MessageBox.Show("读卡器被占用", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Case FE_CONNECT
+                MessageBox.Show("不能正确连接，请检查连接线路", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Case Else
+                MessageBox.Show("连接失败，请重起本程序", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        End Select
+
+        Try
+            Dim Nums(20) As Byte
+            FTPhoneNumber(Nums)
+            mPhone = System.Text.Encoding.Default.GetString(Nums)
+        Catch mExp As Exception
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
+            Exit Sub
+        End Try
+
+        If mIsConnect = 1 Then
+            mFileCtx.dwSize = Marshal.SizeOf(mFileCtx)
+            Try
+                lngResult = FTSMS_SelectFile(mFileCtx)
+            Catch mExp As Exception
+                BeginInvoke(_FinishedCard)
+                Exit Sub
+            End Try
+            Select Case lngResult
+                Case FE_SUCCESS
+                    mIsConnect += 1
+                Case FE_DIR_NOT_FOUND
+                    MessageBox.Show("短消息目录不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Case FE_FILE_NOT_FOUND
+                    MessageBox.Show("短消息文件不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                Case Else
+                    MessageBox.Show("不能正确读取短消息，请重起本程序", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            End Select
+            BeginInvoke(_ShowCardCountAndNum, New Object() {mFileCtx.nRecCount, mPhone})
+        End If
+
+        If mIsConnect = 2 Then
+            Dim ItemW As New FT_SMS_ITEMW
+            Dim mTime As DateTime
+            ItemW.dwSize = Marshal.SizeOf(ItemW)
+            Dim mRows() As Data.DataRow = DrataLioManageInfo.m_DataSet.Tables("Msg").Select("colIsWrite")
+            ' Rows past the slot count are dropped, as in WriteCardPhone.
+            For i As Integer = 0 To mFileCtx.nRecCount - 1
+                ItemW.Index = i
+                If i < mRows.Length Then
+                    ItemW.Num = mRows(i).Item("colPhone")
+                    ItemW.Msg = mRows(i).Item("colItem")
+                    ItemW.Type = mRows(i).Item("colType")
+                    mTime = mRows(i).Item("colTime")
+                    ItemW.SaveTime.wYear = mTime.Year
+                    ItemW.SaveTime.wMonth = mTime.Month
+                    ItemW.SaveTime.wDayOfWeek = mTime.DayOfWeek
+                    ItemW.SaveTime.wDay = mTime.Day
+                    ItemW.SaveTime.wHour = mTime.Hour
+                    ItemW.SaveTime.wMinute = mTime.Minute
+                    ItemW.SaveTime.wSecond = mTime.Second
+                    ItemW.SaveTime.wMilliseconds = mTime.Millisecond
+                Else
+                    ItemW.Num = ""
+                    ItemW.Msg = ""
+                    ItemW.Type = FT_SMS_TYPE_EMPTY
+                    ItemW.SaveTime = New SYSTEMTIME
+                End If
+                Try
+                    lngResult = FTSMS_WriteItemW(ItemW)
+                Catch mExp As Exception
+                    Exit For
+                End Try
+                BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mFileCtx.nRecCount)})
+            Next
+        End If
+
+        If mIsConnect > 0 Then
+            Try
+                lngResult = FTSIM_Disconnect(_mCtx)
+            Catch mExp As Exception
+            End Try
+        End If
+        BeginInvoke(_FinishedCard)
+        BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
+    End Sub
+
 #End Region
 
     Public Sub BeginReadCardPhone()

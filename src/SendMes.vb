@@ -1,7 +1,7 @@
 Imports System
 
 Public Class SendMes
-    Private Declare Function SendSms Lib "kkstar_sms.dll" (ByRef cGateWay As String, ByRef cUserName As String, ByRef cPassword As String, ByRef cPhone As String, ByRef cContent As String, ByRef cNickName As String, ByRef cExtent As String) As String
+    Private Declare Function SendSms Lib "kkstar_sms.dll" (ByVal cGateWay As String, ByVal cUserName As String, ByVal cPassword As String, ByVal cPhone As String, ByVal cContent As String, ByVal cNickName As String, ByVal cExtent As String) As String
     Private Declare Function GetGatewayList Lib "kkstar_sms.dll" () As String
     ''' <summary>
     ''' Set this before the form loads, since Load copies it into the phone box.
