@@ -10,10 +10,10 @@ Public Class MainForm
     '读卡器
     Public _OperateHeadSet As OperateHeadSet
 
-    Private _InformationForm As InformationForm
-    Private _PictureForm As PictureForm
-    Private _PhoneForm As PhoneForm
-    Private _MessageForm As MessageForm
+    Friend _InformationForm As InformationForm
+    Friend _PictureForm As PictureForm
+    Friend _PhoneForm As PhoneForm
+    Friend _MessageForm As MessageForm
     '当前显示的工作
     Private _mCurWork As EnumMainWork
     ''' <summary>

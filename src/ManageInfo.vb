@@ -1339,8 +1339,9 @@ Public Class ManageInfo
             Exit Sub
         End Try
         ' Each EditPhone call that finds an existing row reloads DrataLioFormInfo from the tables
-        ' through GetMangeInfo before the next call runs.
-        With DrataLioFormInfo
+        ' through GetMangeInfo, so the numbers are read from a copy made before the calls.
+        Dim mInfo As stuMangeInfo = DrataLioFormInfo
+        With mInfo
             EditPhone(.mID, .mName, .mWriteCardPhone, EnumRelation.写卡电话)
             EditPhone(.mID, .mName, .mWriteCardPhone, EnumRelation.写卡电话)
             EditPhone(.mID, .mName, .mHomePhone, EnumRelation.住宅电话)
@@ -2330,7 +2331,8 @@ Public Class ManageInfo
                 End Try
                 For I = 0 To mArray.Count - 1
                     mRow = mArray(I)
-                    If mHash.Item(mRow(4)) Is Nothing = False Then mRow(4) = mHash.Item(mRow(4))
+                    ' mRow(5) is the picture's colIDMange.
+                    If mHash.Item(mRow(5)) Is Nothing = False Then mRow(5) = mHash.Item(mRow(5))
                     m_TablePic.Rows.Add(mRow)
                 Next
             End If
