@@ -592,14 +592,17 @@ Public Class ManageInfo
         Dim mRowView As DataRowView
 
         mView = m_TableMsg.DefaultView
+        ' A new row moves the bound message grid, which reloads DrataLioMes, so the values are
+        ' read from a copy made before.
+        Dim mMes As stuMes = DrataLioMes
 
         mRowView = mView.AddNew()
         Try
-            mRowView.Item("colItem") = DrataLioMes.mItem
-            mRowView.Item("colTime") = DrataLioMes.mTime
-            mRowView.Item("colType") = DrataLioMes.mType
-            mRowView.Item("colPhone") = DrataLioMes.mPhone
-            mRowView.Item("colIsWrite") = DrataLioMes.mWrite
+            mRowView.Item("colItem") = mMes.mItem
+            mRowView.Item("colTime") = mMes.mTime
+            mRowView.Item("colType") = mMes.mType
+            mRowView.Item("colPhone") = mMes.mPhone
+            mRowView.Item("colIsWrite") = mMes.mWrite
             mRowView.EndEdit()
             DrataLioMes.mID = mRowView.Item("colID") '得到新增ID后的任务ID
         Catch ex As Exception
@@ -718,19 +721,22 @@ Public Class ManageInfo
         Dim mRowView As DataRowView
 
         mView = m_TablePic.DefaultView
+        ' A new row moves the bound picture grid, which reloads DrataLioPic, so the values are
+        ' read from a copy made before.
+        Dim mPic As stuPicShow = DrataLioPic
 
         mRowView = mView.AddNew()
         Try
-            mRowView.Item("colPath") = DrataLioPic.mPath
-            mRowView.Item("colTime") = DrataLioPic.mTime
+            mRowView.Item("colPath") = mPic.mPath
+            mRowView.Item("colTime") = mPic.mTime
             ' Type 1 is the first picture type that InitData seeds.
             mRowView.Item("colIDPicType") = 1 '没有级连选择相片功能 统一插入相片
-            mRowView.Item("colRemark") = DrataLioPic.mRemark
-            mRowView.Item("colIDMange") = DrataLioPic.mMangeID
+            mRowView.Item("colRemark") = mPic.mRemark
+            mRowView.Item("colIDMange") = mPic.mMangeID
             mRowView.EndEdit()
             DrataLioPic.mID = mRowView.Item("colID")
             ' Resolves to "" when mMangeID matches no contact.
-            DrataLioPic.mName = FindMangeName(DrataLioPic.mMangeID)
+            DrataLioPic.mName = FindMangeName(mPic.mMangeID)
 
         Catch ex As Exception
             mRowView.CancelEdit()

@@ -93,15 +93,16 @@ Public Class MessageForm
 
 #Region "Win32 接口"
     ''' <summary>
-    ''' Plain Declare passes these strings as ANSI.
+    ''' These strings are passed as ANSI char*. A plain ByVal String in a Declare is passed by
+    ''' reference and copied back, which Mono cannot do for non-ASCII text.
     ''' </summary>
-    Private Declare Function SendSms Lib "kkstar_sms.dll" (ByVal cGateWay As String, _
-            ByVal cUserName As String, _
-            ByVal cPassword As String, _
-            ByVal cPhone As String, _
-            ByVal cContent As String, _
-            ByVal cNickName As String, _
-            ByVal cExtent As String) As String
+    Private Declare Function SendSms Lib "kkstar_sms.dll" (<MarshalAs(UnmanagedType.LPStr)> ByVal cGateWay As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cUserName As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cPassword As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cPhone As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cContent As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cNickName As String, _
+            <MarshalAs(UnmanagedType.LPStr)> ByVal cExtent As String) As String
     Private Declare Function GetGatewayList Lib "kkstar_sms.dll" () As String
 #End Region
 

@@ -1,7 +1,13 @@
 Imports System
 
 Public Class SendMes
-    Private Declare Function SendSms Lib "kkstar_sms.dll" (ByVal cGateWay As String, ByVal cUserName As String, ByVal cPassword As String, ByVal cPhone As String, ByVal cContent As String, ByVal cNickName As String, ByVal cExtent As String) As String
+    Private Declare Function SendSms Lib "kkstar_sms.dll" (<Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cGateWay As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cUserName As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cPassword As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cPhone As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cContent As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cNickName As String, _
+            <Runtime.InteropServices.MarshalAs(Runtime.InteropServices.UnmanagedType.LPStr)> ByVal cExtent As String) As String
     Private Declare Function GetGatewayList Lib "kkstar_sms.dll" () As String
     ''' <summary>
     ''' Set this before the form loads, since Load copies it into the phone box.
