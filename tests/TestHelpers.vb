@@ -11,7 +11,13 @@ Friend Module TestHelpers
     ''' InitSystem, then a shown MainForm, as ModMain.Main runs them.
     ''' </summary>
     Function StartProgram() As MainForm
+        ' A new process starts with empty records.
         DrataLioState = New stuState
+        DrataLioFormInfo = New stuMangeInfo
+        DrataLioPic = New stuPicShow
+        DrataLioPhone = New stuPhone
+        DrataLioMes = New stuMes
+        DrataLioAwake = New stuAwake
         mAnswers.Clear()
         If mTimer IsNot Nothing Then mTimer.Dispose()
         mTimer = Nothing

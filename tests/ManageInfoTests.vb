@@ -1,0 +1,97 @@
+Public Class ManageInfoTests
+
+    <Fact>
+    Public Sub EditedContactKeepsEveryEditedPhone()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioFormInfo.Init()
+            DrataLioFormInfo.mName = "张三"
+            DrataLioFormInfo.mWriteCardPhone = "13800000001"
+            DrataLioFormInfo.mHomePhone = "0755111"
+            DrataLioFormInfo.mMobilePhoneMain = "13900000002"
+            DrataLioManageInfo.AddMangeInfoTable()
+            DrataLioManageInfo.GetMangeInfo("张三")
+            DrataLioFormInfo.mHomePhone = "0755999"
+            DrataLioFormInfo.mMobilePhoneMain = "13911111111"
+            DrataLioManageInfo.EditMangeInfoTable()
+            DrataLioManageInfo.GetMangeInfo("张三")
+            Assert.Equal("0755999", DrataLioFormInfo.mHomePhone)
+            Assert.Equal("13911111111", DrataLioFormInfo.mMobilePhoneMain)
+            Assert.Equal("13800000001", DrataLioFormInfo.mWriteCardPhone)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MergedPictureStaysWithItsContact()
+        Dim mFile As String = TempFile("pictures.dat")
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioManageInfo.AddPhone("李四", "13100000004", True)
+            DrataLioManageInfo.AddPhone("张三", "13100000003", True)
+            DrataLioPic.Init()
+            DrataLioPic.mPath = "zhangsan.png"
+            DrataLioPic.mMangeID = DrataLioManageInfo.FindMangeID("张三")
+            DrataLioManageInfo.AddPic()
+            DrataLioManageInfo.SerializeData(mFile, "pw")
+        Finally
+            CloseProgram(mForm)
+        End Try
+
+        mForm = StartProgram()
+        Try
+            ' 王二 takes the next ID, so the file's 张三 ID is 李四's here.
+            DrataLioManageInfo.AddPhone("王二", "13100000002", True)
+            Assert.True(DrataLioManageInfo.ReadSerializeDataAdd(mFile, "pw"))
+            Dim mPic() As DataRow = DrataLioManageInfo.m_TablePic.Select("colPath = 'zhangsan.png'")
+            Assert.Equal(DrataLioManageInfo.FindMangeID("张三"), CInt(mPic(0).Item("colIDMange")))
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PictureAddedFromThePanelIsSavedForTheChosenContact()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioState.curSaveFile = TempFile("picture.dat")
+            mForm.ButPic.PerformClick()
+            ClickToolBar(mForm, "添加")
+            Dim mPanel As PictureForm = mForm._PictureForm
+            Answer(Sub(f)
+                       CType(f, FindMangeID).LstMange.SelectedItem = "远航信息"
+                       CType(f, FindMangeID).ButOK.PerformClick()
+                   End Sub)
+            mPanel.XpButton1.PerformClick()
+            Assert.Equal("远航信息", mPanel.TxtPicName.Text)
+            mPanel.TxtPicPath.Text = "logo.png"
+            mPanel.TxtPicRemark.Text = "标志"
+            ClickToolBar(mForm, "保存")
+            Dim mPic() As DataRow = DrataLioManageInfo.m_TablePic.Select("colPath = 'logo.png'")
+            Assert.Equal(DrataLioManageInfo.FindMangeID("远航信息"), CInt(mPic(0).Item("colIDMange")))
+            Assert.Equal("标志", mPic(0).Item("colRemark"))
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub PickingCityWhileEditingFillsItsPostCode()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioState.curSaveFile = TempFile("city.dat")
+            Dim mCard As InformationForm = mForm._InformationForm
+            ClickToolBar(mForm, "编辑")
+            mCard.ComProvince.SelectedItem = "北京"
+            mCard.ComProvince.SelectedItem = "广东"
+            mCard.ComCity.SelectedItem = "深圳"
+            Assert.Equal("518000", mCard.TxtPostCode.Text)
+            ClickToolBar(mForm, "保存")
+            Assert.Equal("518000", DrataLioFormInfo.mPostCode)
+            Assert.Equal("深圳", DrataLioFormInfo.mCity)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+End Class
