@@ -117,7 +117,8 @@ Public Structure stuMes
         mID = -1
         mItem = "" : mPhone = ""
         mTime = Now
-        mType = 0
+        ' 1 as GetMesInfo reads a message with no type; 0 is an empty slot on the card.
+        mType = 1
         mWrite = False
     End Sub
 End Structure

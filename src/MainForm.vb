@@ -28,6 +28,7 @@ Public Class MainForm
         DrataLioManageInfo = New ManageInfo
         DrataLioFormInfo.Init()
         DrataLioPic.Init()
+        DrataLioMes.Init()
         DrataLioManageInfo.GetMangeInfoByid(0)
         Me.Text = DrataLioState.mMainFormTxt
 
@@ -74,14 +75,28 @@ Public Class MainForm
         StatusBarPanel3.Text = "记录数: " & mCount
     End Sub
 
+    ''' <summary>
+    ''' Card work starts from the toolbar of the panel shown, so its counts go to that panel.
+    ''' </summary>
     Public Sub OnShowPhoneCount(ByVal mCount As String, ByVal mPhone As String)
-        _PhoneForm.ShowPhoneCount(mCount, mPhone)
-        _MessageForm.ShowPhoneCount(mCount, mPhone)
+        If _mCurWork = EnumMainWork.短信管理 Then
+            _MessageForm.ShowPhoneCount(mCount, mPhone)
+        Else
+            _PhoneForm.ShowPhoneCount(mCount, mPhone)
+        End If
     End Sub
 
+    ''' <summary>
+    ''' Both grids are bound again; the shown panel's last, so that the status bar counts its rows.
+    ''' </summary>
     Public Sub OnFinishedCard()
-        _PhoneForm.FinishedCard()
-        _MessageForm.FinishedCard()
+        If _mCurWork = EnumMainWork.短信管理 Then
+            _PhoneForm.FinishedCard()
+            _MessageForm.FinishedCard()
+        Else
+            _MessageForm.FinishedCard()
+            _PhoneForm.FinishedCard()
+        End If
         InitTreeView()
     End Sub
 
@@ -279,6 +294,11 @@ Public Class MainForm
             Select Case MessageBox.Show("数据已修改，是否保存？", "系统维护", MessageBoxButtons.YesNoCancel, MessageBoxIcon.Question)
                 Case DialogResult.Yes
                     ButClick("保存")
+                    ' A cancelled save leaves the changes unsaved, so the window stays open.
+                    If _blnIsEdit Then
+                        e.Cancel = True
+                        Exit Sub
+                    End If
                 Case DialogResult.Cancel
                     e.Cancel = True
                     Exit Sub

@@ -102,7 +102,7 @@ Public Class ManageInfo
 
         '电话
         mColumn = New DataColumn("colID", IntType)
-        ' IDs start at 1 and rise by 1. Imported rows keep the colID values they carry.
+        ' IDs start at 1 and rise by 1.
         mColumn.AutoIncrement = True
         mColumn.AutoIncrementSeed = 1
         mColumn.AutoIncrementStep = 1
@@ -1703,8 +1703,9 @@ Public Class ManageInfo
         Dim IntIDPhone As Integer
         mView = m_TablePhone.DefaultView
 
-        mView.Sort = "colID"
+        ' Read before the sort: re-sorting moves the bound phone grid, which reloads DrataLioPhone.
         IntIDPhone = DrataLioPhone.mID
+        mView.Sort = "colID"
         If IntIDPhone = 0 Then
             MessageBox.Show("不能正确删除信息!", "错误提示", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Exit Sub
@@ -2186,13 +2187,13 @@ Public Class ManageInfo
     End Function
 
     ''' <summary>
-    ''' Requires at least one contact row. With none, Item(-1) throws.
+    ''' The largest contact ID, or 0 when there is no contact.
     ''' </summary>
     Private Function FindMangeMaxID() As Integer
         Dim mView As DataView = m_TableMangeInfo.DefaultView
         Dim index As Integer
         mView.Sort = "colID"
-        index = mView.Item(mView.Count - 1).Item(0) ''colID
+        If mView.Count > 0 Then index = mView.Item(mView.Count - 1).Item(0) ''colID
 
         FindMangeMaxID = index
     End Function
@@ -2252,6 +2253,7 @@ Public Class ManageInfo
                     mHash.Add(CInt(mRow(0)), MAXID)
                     mRow(0) = MAXID
                     m_TableMangeInfo.Rows.Add(mRow)
+                    Me.AddGroup(MAXID, Me.FindGroupIDType("人员分组\全体人员"))
                     MAXID = MAXID + 1
                 Else
                     '找到存在的人员信息 映射到电话与相片表
@@ -2268,8 +2270,10 @@ Public Class ManageInfo
                     ReadSerializeDataAdd = False
                 End Try
                 For I = 0 To mArray.Count - 1
-                    ' Messages and reminders are appended with their file IDs unchanged.
-                    m_TableMsg.Rows.Add(CType(mArray(I), Object()))
+                    ' With no colID the table numbers the merged row itself.
+                    mRow = mArray(I)
+                    mRow(0) = Nothing
+                    m_TableMsg.Rows.Add(mRow)
                 Next
             End If
 
@@ -2289,6 +2293,7 @@ Public Class ManageInfo
                     If ID = -1 Then
                         '判断原实体ID是否与当前ID对应
                         If mHash.Item(mRow(4)) Is Nothing = False Then mRow(4) = mHash.Item(mRow(4))
+                        mRow(0) = Nothing
                         m_TablePhone.Rows.Add(mRow)
                     End If
                 Next
@@ -2339,6 +2344,7 @@ Public Class ManageInfo
                     mRow = mArray(I)
                     ' mRow(5) is the picture's colIDMange.
                     If mHash.Item(mRow(5)) Is Nothing = False Then mRow(5) = mHash.Item(mRow(5))
+                    mRow(0) = Nothing
                     m_TablePic.Rows.Add(mRow)
                 Next
             End If
@@ -2362,7 +2368,9 @@ Public Class ManageInfo
                     ReadSerializeDataAdd = False
                 End Try
                 For I = 0 To mArray.Count - 1
-                    m_TableAwake.Rows.Add(CType(mArray(I), Object()))
+                    mRow = mArray(I)
+                    mRow(0) = Nothing
+                    m_TableAwake.Rows.Add(mRow)
                 Next
             End If
             '工作事务
@@ -2377,6 +2385,7 @@ Public Class ManageInfo
                     mRow = mArray(I)
                     ' mRow(5) is the affair's colIDMange.
                     If mHash.Item(mRow(5)) Is Nothing = False Then mRow(5) = mHash.Item(mRow(5))
+                    mRow(0) = Nothing
                     m_TableAffair.Rows.Add(mRow)
                 Next
             End If

@@ -288,10 +288,6 @@ Public Class DataGridPhoneColumn
             Case Else
                 PhoneTypeStr = ""
         End Select
-        ' Only values whose text starts with "1" get their type name drawn.
-        If Left(PhoneNumber, 1) <> "1" Then
-            Exit Sub
-        End If
         If Trim(PhoneNumber).Length = 0 Then Exit Sub
 
         Dim r As New RectangleF(rectPhone.X, rectPhone.Y, rectPhone.Width, rectPhone.Height)

@@ -120,6 +120,15 @@ Public Class PhoneForm
         End With
         colStyle.TextBox.Enabled = False
         tbpst.GridColumnStyles.Add(colStyle)
+        colStyle = New DataGridPhoneColumn
+        With colStyle
+            .HeaderText = "类型"
+            .MappingName = "colIDPhoneType"
+            .Alignment = HorizontalAlignment.Left
+            .Width = 100
+        End With
+        colStyle.TextBox.Enabled = False
+        tbpst.GridColumnStyles.Add(colStyle)
         DataGrid1.TableStyles.Clear()
         DataGrid1.TableStyles.Add(tbpst)
     End Sub

@@ -325,8 +325,9 @@ int FTSMS_WriteItemW(FT_SMS_ITEMW *item)
     Sms *s = &sms[item->Index];
     free(s->num); free(s->msg);
     s->type = item->Type;
-    s->num = from_utf16(item->Num, 44);
-    s->msg = from_utf16(item->Msg, 256);
+    /* Type 0 (FT_SMS_TYPE_EMPTY) frees the slot: it keeps no number or text. */
+    s->num = item->Type ? from_utf16(item->Num, 44) : strdup("");
+    s->msg = item->Type ? from_utf16(item->Msg, 256) : strdup("");
     s->time = item->SaveTime;
     return FE_SUCCESS;
 }

@@ -1,10 +1,10 @@
 Public Class CardAndSmsTests
 
-    Private Function WriteCard() As String
+    Private Function WriteCard(Optional ByVal mMoreLines As String = "") As String
         Dim mCard As String = TempFile("card.txt")
         File.WriteAllText(mCard, "NUMBER" & vbTab & "13811112222" & vbLf & "ADN_SLOTS" & vbTab & "5" & vbLf & "SMS_SLOTS" & vbTab & "4" & vbLf &
                           "ADN" & vbTab & "1" & vbTab & "周八" & vbTab & "13122223333" & vbLf &
-                          "SMS" & vbTab & "2" & vbTab & "1" & vbTab & "2026-11-20 09:30:00" & vbTab & "13122223333" & vbTab & "晚上见" & vbLf)
+                          "SMS" & vbTab & "2" & vbTab & "1" & vbTab & "2026-11-20 09:30:00" & vbTab & "13122223333" & vbTab & "晚上见" & vbLf & mMoreLines)
         Environment.SetEnvironmentVariable("DRATALIO_SIM_CARD", mCard)
         Return mCard
     End Function
@@ -27,6 +27,55 @@ Public Class CardAndSmsTests
             Assert.Contains("当前手机卡最大容量：5", mForm._PhoneForm.Label1.Text)
             Assert.Contains("13811112222", mForm._PhoneForm.Label1.Text)
             Assert.NotNull(FindNode(mForm.TreeView1.Nodes, "人员分组\全体人员\周八"))
+            ' The counts go to the panel that read the card.
+            Assert.DoesNotContain("当前手机卡最大容量：5", mForm._MessageForm.Label1.Text)
+            Assert.Equal("记录数: 1", mForm.StatusBarPanel3.Text)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAPhoneAfterReadingTheCardDeletesTheChosenRow()
+        WriteCard("ADN" & vbTab & "2" & vbTab & "王小明" & vbTab & "13912345678" & vbLf & "ADN" & vbTab & "3" & vbTab & "李华" & vbTab & "075588886666" & vbLf)
+        Dim mForm As MainForm = StartProgram()
+        Try
+            mForm.ButPhone.PerformClick()
+            ClickToolBar(mForm, "读手机卡")
+            Pump(Function() DrataLioManageInfo.FindMangeID("李华") <> -1)
+            WaitForCard(mForm)
+            ' Sorted by number, 王小明's row is the last; sorted by ID, 李华's is.
+            Dim mGrid As DataGrid = mForm._PhoneForm.DataGrid1
+            Assert.Equal("王小明", mGrid(2, 1))
+            mGrid.CurrentCell = New DataGridCell(2, 1)
+            ' The confirmation box takes the focus from the grid, which ends its edit.
+            mGrid.EndEdit(mGrid.TableStyles(0).GridColumnStyles(1), 2, False)
+            AnswerMessage()
+            ClickToolBar(mForm, "删除电话")
+            Assert.Empty(DrataLioManageInfo.m_TablePhone.Select("colPhoneCode = '13912345678'"))
+            Assert.Single(DrataLioManageInfo.m_TablePhone.Select("colPhoneCode = '075588886666'"))
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub MessageAddedWithTheDialogIsWrittenToTheCard()
+        Dim mCard As String = WriteCard()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            mForm.ButMes.PerformClick()
+            Answer(Sub(f)
+                       CType(f, FrmMes).TxtPhone.Text = "13900000009"
+                       CType(f, FrmMes).TxtItem.Text = "明早出发"
+                       CType(f, FrmMes).ChkWrite.Checked = True
+                       CType(f, FrmMes).ButOK.PerformClick()
+                   End Sub)
+            ClickToolBar(mForm, "添加短信")
+            ClickToolBar(mForm, "写手机卡")
+            ' An empty slot (type 0) is not written to the card.
+            Pump(Function() File.ReadAllText(mCard).Contains("明早出发"))
+            WaitForCard(mForm)
         Finally
             CloseProgram(mForm)
         End Try

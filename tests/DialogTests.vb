@@ -61,6 +61,20 @@ Public Class DialogTests
     End Sub
 
     <Fact>
+    Public Sub EditingMessageWithNoneChosenSaysSo()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            mForm.ButMes.PerformClick()
+            Answer(Sub(f) CType(f, FrmMes).ButOK.PerformClick())
+            Dim mMessage As Func(Of String) = AnswerMessage()
+            ClickToolBar(mForm, "编辑短信")
+            Assert.Contains("不能正确编辑信息", mMessage())
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PhoneDialogAddsNumberForNewContactAndEditsIt()
         Dim mForm As MainForm = StartProgram()
         Try

@@ -76,6 +76,26 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub PhoneGridNamesTheTypeOfEachNumber()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioManageInfo.AddPhone("0755111", "远航信息", True, DrataLioManageInfo.FindMangeID("远航信息"), EnumRelation.住宅电话)
+            mForm.ButPhone.PerformClick()
+            mForm.TreeView1.SelectedNode = FindNode(mForm.TreeView1.Nodes, "人员分组\商务\远航信息")
+            Dim mGrid As DataGrid = mForm._PhoneForm.DataGrid1
+            Dim mColumn As DataGridColumnStyle = mGrid.TableStyles(0).GridColumnStyles("colIDPhoneType")
+            Assert.IsType(Of DataGridPhoneColumn)(mColumn)
+            ' The cell is filled red; the type name is drawn over it.
+            Dim mBitmap As New Bitmap(100, 20)
+            Dim mPaint As MethodInfo = GetType(DataGridPhoneColumn).GetMethod("Paint", BindingFlags.NonPublic Or BindingFlags.Instance, Nothing, New Type() {GetType(Graphics), GetType(Rectangle), GetType(CurrencyManager), GetType(Integer)}, Nothing)
+            mPaint.Invoke(mColumn, New Object() {Graphics.FromImage(mBitmap), New Rectangle(0, 0, 100, 20), mGrid.BindingContext(mGrid.DataSource, mGrid.DataMember), 0})
+            Assert.Contains(Enumerable.Range(0, 2000).Select(Function(i) mBitmap.GetPixel(i Mod 100, i \ 100).ToArgb()), Function(c) c <> Color.Red.ToArgb())
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub DroppingContactOnGroupAddsItThere()
         Dim mForm As MainForm = StartProgram()
         Try
@@ -133,7 +153,22 @@ Public Class MainFormTests
             AnswerFile(mForm.OpenFileDialog1, mFile)
             AnswerInput("")
             mForm.ButClick("导入")
-            Assert.NotNull(FindNode(mForm.TreeView1.Nodes, "人员分组\全体人员\赵六"))
+            Assert.NotNull(FindNode(mForm.TreeView1.Nodes, "人员分组\全体人员\星河电子"))
+            Assert.True(mForm._blnIsEdit)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ClosingStaysOpenWhenTheSaveItAskedForIsCancelled()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            mForm._blnIsEdit = True
+            Answer(Sub(f) f.DialogResult = DialogResult.Yes)
+            Answer(Sub(f) CType(GetType(FileDialog).GetField("cancelButton", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(mForm.SaveFileDialog1), Button).PerformClick())
+            mForm.Close()
+            Assert.False(mForm.IsDisposed)
             Assert.True(mForm._blnIsEdit)
         Finally
             CloseProgram(mForm)

@@ -52,6 +52,48 @@ Public Class ManageInfoTests
     End Sub
 
     <Fact>
+    Public Sub MergedRowsTakeNewIDs()
+        Dim mFile As String = TempFile("ids.dat")
+        Dim mForm As MainForm = StartProgram()
+        Try
+            With DrataLioManageInfo
+                .AddPhone("赵六", "13600000006", True)
+                .AddMsg("早上好", "13600000006", Now, 1, False)
+                Dim mID As Integer = .FindMangeID("赵六")
+                .m_TablePic.Rows.Add(Nothing, "zhao.png", Now, "", 1, mID)
+                .m_TableAwake.Rows.Add(Nothing, Now, "回电话", False, False, False)
+                .m_TableAffair.Rows.Add(Nothing, Now, "签合同", "", "赵六", mID)
+                .SerializeData(mFile, "")
+                ' A number new here, so that the file's phone row is merged too.
+                .m_TablePhone.Rows(0).Item("colPhoneCode") = "13600000007"
+                Assert.True(.ReadSerializeDataAdd(mFile, ""))
+                For Each mTable As DataTable In New DataTable() {.m_TableMsg, .m_TablePhone, .m_TablePic, .m_TableAwake, .m_TableAffair}
+                    Assert.Equal(2, mTable.Rows.Cast(Of DataRow)().Select(Function(r) r.Item("colID")).Distinct().Count())
+                Next
+            End With
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub ImportWithNoContactLeftNumbersContactsFromOne()
+        Dim mFile As String = TempFile("nocontact.dat")
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioManageInfo.SerializeData(mFile, "")
+            DrataLioManageInfo.DelMangeInfoTable()
+            DrataLioManageInfo.DelMangeInfoTable()
+            AnswerFile(mForm.OpenFileDialog1, mFile)
+            AnswerInput("")
+            mForm.ButClick("导入")
+            Assert.Equal(1, DrataLioManageInfo.FindMangeID("星河电子"))
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PictureAddedFromThePanelIsSavedForTheChosenContact()
         Dim mForm As MainForm = StartProgram()
         Try
