@@ -394,6 +394,8 @@ Public Class InformationForm
 
         mProvincePos = ComProvince.SelectedIndex
         mCityPos = ComCity.SelectedIndex
+        ' -1 means no city is chosen; the post code then stays.
+        If mCityPos = -1 Then Exit Sub
         mCitys = DrataLioCityInfo.DrataLioCity(mProvincePos)
         ' Each city entry is an ArrayList of name (0) and post code (1). Picking a city overwrites
         ' the post code.
@@ -543,6 +545,7 @@ Public Class InformationForm
         ' Passes the name as currently typed, which may not be saved yet.
         groupForm._mName = TxTName.Text
         groupForm.ShowDialog()
+        groupForm.Dispose()
     End Sub
 
 #End Region

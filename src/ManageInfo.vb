@@ -1668,7 +1668,9 @@ Public Class ManageInfo
         If index <> -1 Then
             mGroupName = mView.Item(index).Item("colGroupName")
             If mGroupName <> "" Then
-                drs = m_TableGroupType.Select("colGroupName like '" & Replace(mGroupName, "'", "''") & "*'")
+                ' The group itself and the groups under it, whose paths go on after a "\".
+                mGroupName = Replace(mGroupName, "'", "''")
+                drs = m_TableGroupType.Select("colGroupName = '" & mGroupName & "' or colGroupName like '" & mGroupName & "\*'")
                 For I As Integer = 0 To drs.Length - 1
                     Call DelGroupTablebyType(drs(I).Item("colID"))
                     index = mView.Find(drs(I).Item("colID"))
@@ -1997,10 +1999,11 @@ Public Class ManageInfo
     End Function
     ''' <summary>
     ''' BeginLoadData suspends notifications, index upkeep and constraints on these tables until
-    ''' EndDataInit.
+    ''' EndDataInit. Each table keeps the DataSet's EnforceConstraints as it found it, so only
+    ''' the first, m_TableMsg, keeps True, and EndDataInit ends it last to turn them back on.
     ''' </summary>
     Private Sub BeginDataInit()
-        m_TableMsg.BeginInit()
+        m_TableMsg.BeginLoadData()
         m_TableMangeInfo.BeginLoadData()
         m_TablePhone.BeginLoadData()
         m_TablePhoneType.BeginLoadData()
@@ -2012,7 +2015,6 @@ Public Class ManageInfo
     End Sub
     Private Sub EndDataInit()
 
-        m_TableMsg.EndLoadData()
         m_TableMangeInfo.EndLoadData()
         m_TablePhone.EndLoadData()
         m_TablePhoneType.EndLoadData()
@@ -2021,6 +2023,7 @@ Public Class ManageInfo
         m_TableGroupType.EndLoadData()
         m_TablePic.EndLoadData()
         m_TablePicType.EndLoadData()
+        m_TableMsg.EndLoadData()
     End Sub
 
     ''' <summary>
@@ -2064,6 +2067,8 @@ Public Class ManageInfo
             Catch ex As Exception
                 MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 ReadSerializeData = False
+                ' Nothing is added from a block that failed.
+                mData = New ArrayList
             End Try
             For I = 0 To mData.Count - 1
                 ' Rows are added by position and keep the colID values saved in the file.
@@ -2076,6 +2081,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TableMsg.Rows.Add(CType(mData(I), Object()))
@@ -2087,6 +2093,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TablePhone.Rows.Add(CType(mData(I), Object()))
@@ -2102,6 +2109,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TablePhoneType.Rows.Add(CType(mData(I), Object()))
@@ -2113,6 +2121,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TableGroup.Rows.Add(CType(mData(I), Object()))
@@ -2124,6 +2133,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TableGroupType.Rows.Add(CType(mData(I), Object()))
@@ -2135,6 +2145,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TablePic.Rows.Add(CType(mData(I), Object()))
@@ -2146,6 +2157,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TablePicType.Rows.Add(CType(mData(I), Object()))
@@ -2159,6 +2171,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TableAwake.Rows.Add(CType(mData(I), Object()))
@@ -2170,6 +2183,7 @@ Public Class ManageInfo
                 Catch ex As Exception
                     MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     ReadSerializeData = False
+                    mData = New ArrayList
                 End Try
                 For I = 0 To mData.Count - 1
                     m_TableAffair.Rows.Add(CType(mData(I), Object()))

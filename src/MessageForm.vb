@@ -131,10 +131,10 @@ Public Class MessageForm
         Dim cExtent As String = ""
         ' Gateway, user name, phone and content are required. Password and nickname may be empty.
         If Len(cGateWay) > 0 And Len(cUserName) > 0 And Len(cPhone) > 0 And Len(cContent) > 0 Then
-            ' Each gateway entry must end in three digits giving the per-message character limit;
-            ' an entry ending in "070" gives 70.
-            Dim curCharCount As Integer = CInt(Me.cmbGateway.Text.Substring(Me.cmbGateway.Text.Length - 3))
-            If cContent.Length > curCharCount Then
+            ' A gateway entry ending in three digits gives the per-message character limit; an entry
+            ' ending in "070" gives 70. Other entries set no limit.
+            Dim curCharCount As Integer
+            If Integer.TryParse(Microsoft.VisualBasic.Right(Me.cmbGateway.Text, 3), curCharCount) AndAlso cContent.Length > curCharCount Then
                 ' Content longer than the limit needs confirmation. Declining returns without
                 ' sending.
                 If MessageBox.Show("你的内容超过了" & curCharCount & "个汉字,将分多条发送,继续么?", "系统提示", MessageBoxButtons.YesNo, MessageBoxIcon.Information) <> DialogResult.Yes Then
@@ -306,9 +306,8 @@ Public Class MessageForm
     Private Sub cmbGateway_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmbGateway.SelectedIndexChanged
         Dim tmpGateway As String = Me.cmbGateway.Text
         If tmpGateway = "" Then Exit Sub
-        ' The same three-character suffix as the send check. Entries shorter than three characters
-        ' are not handled here.
-        Dim curCharCount As String = tmpGateway.Substring(tmpGateway.Length - 3)
+        ' The same three-character suffix as the send check.
+        Dim curCharCount As String = Microsoft.VisualBasic.Right(tmpGateway, 3)
         Me.lblError.Text = "单条最大字符数:" & curCharCount
     End Sub
 

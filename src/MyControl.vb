@@ -118,6 +118,7 @@ Friend Class XPButton
                 LPen = New Pen(Color.FromArgb(140, 140, 140), 1)
                 e.Graphics.DrawLines(LPen, aryPoint2)
                 '内边
+                LPen.Dispose()
                 LPen = New Pen(Color.FromArgb(200, 200, 200), 1)
                 ' Point takes Integer, so the 1.5 offsets are rounded half to even. A height of 30
                 ' gives 28.5, which becomes 28, while a width of 75 gives 73.5, which becomes 74.
@@ -129,6 +130,7 @@ Friend Class XPButton
                 aryPoint1(0) = New Point(Me.Bounds.Width - 1.5, 1)
                 aryPoint1(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
                 aryPoint1(2) = New Point(1, Me.Bounds.Height - 1.5)
+                LPen.Dispose()
                 LPen = New Pen(Color.FromArgb(120, 120, 120), 1)
                 e.Graphics.DrawLines(LPen, aryPoint1)
                 LPen.Dispose()
@@ -149,6 +151,7 @@ Friend Class XPButton
                 LPen1 = New Pen(Color.FromArgb(140, 140, 140), 1)
                 e.Graphics.DrawLines(LPen1, aryPoint22)
                 '内边
+                LPen1.Dispose()
                 LPen1 = New Pen(Color.FromArgb(200, 200, 200), 1)
                 aryPoint11(0) = New Point(1, rect.Height - 1.5)
                 aryPoint11(1) = New Point(1, 1)
@@ -158,6 +161,7 @@ Friend Class XPButton
                 aryPoint11(0) = New Point(Me.Bounds.Width - 1.5, 1)
                 aryPoint11(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
                 aryPoint11(2) = New Point(1, Me.Bounds.Height - 1.5)
+                LPen1.Dispose()
                 LPen1 = New Pen(Color.FromArgb(120, 120, 120), 1)
                 e.Graphics.DrawLines(LPen1, aryPoint11)
                 LPen1.Dispose()
@@ -180,6 +184,7 @@ Friend Class XPButton
                 LPen2 = New Pen(Color.FromArgb(140, 140, 140), 1)
                 e.Graphics.DrawLines(LPen2, aryPoint222)
                 '内边
+                LPen2.Dispose()
                 LPen2 = New Pen(Color.FromArgb(120, 120, 120), 1)
                 aryPoint111(0) = New Point(1, rect.Height - 1.5)
                 aryPoint111(1) = New Point(1, 1)
@@ -189,6 +194,7 @@ Friend Class XPButton
                 aryPoint111(0) = New Point(Me.Bounds.Width - 1.5, 1)
                 aryPoint111(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
                 aryPoint111(2) = New Point(1, Me.Bounds.Height - 1.5)
+                LPen2.Dispose()
                 LPen2 = New Pen(Color.FromArgb(200, 200, 200), 1)
                 e.Graphics.DrawLines(LPen2, aryPoint111)
                 LPen2.Dispose()
@@ -199,7 +205,8 @@ Friend Class XPButton
         lStrFormat = New StringFormat
         lStrFormat.Alignment = StringAlignment.Center
         lStrFormat.LineAlignment = StringAlignment.Center
-        e.Graphics.DrawString(Me.Text, Me.Font, New SolidBrush(Color.Black), rect, lStrFormat)
+        e.Graphics.DrawString(Me.Text, Me.Font, Brushes.Black, rect, lStrFormat)
+        lStrFormat.Dispose()
     End Sub
 
 End Class

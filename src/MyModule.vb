@@ -109,9 +109,14 @@ Module ModMain
             Dim sr As Stream = File.OpenRead(DrataLioState.sysPath & "\CityInfo.bin")
             '文件的数据反序列化到对象中
             Dim bf As New BinaryFormatter
-            ' A file that is present replaces the whole structure, lists included.
-            DrataLioCityInfo = CType(bf.Deserialize(sr), stuCityInfo)
-            sr.Close()
+            ' A file that is present replaces the whole structure, lists included. One that cannot be
+            ' read leaves the lists empty.
+            Try
+                DrataLioCityInfo = CType(bf.Deserialize(sr), stuCityInfo)
+            Catch ex As Exception
+            Finally
+                sr.Close()
+            End Try
         End If
 
         '初始化系统参数

@@ -21,12 +21,14 @@ Partial Public Class OperateHeadSet
     ''' <summary>
     ''' Stops any running card thread and disconnects before the native library is finalized. Both
     ''' happen before the base call, while the handle can still accept the FinishedCard post from
-    ''' StopCard. A handle recreation skips StopCard but still finalizes.
+    ''' StopCard. A handle recreation skips both, so the library stays initialized.
     ''' </summary>
     Protected Overrides Sub OnHandleDestroyed(ByVal e As EventArgs)
         'Window Handle被销毁时调用
-        If Not Me.RecreatingHandle Then StopCard()
-        FinalHeadSetCard()
+        If Not Me.RecreatingHandle Then
+            StopCard()
+            FinalHeadSetCard()
+        End If
         MyBase.OnHandleDestroyed(e)
     End Sub
 
@@ -282,8 +284,8 @@ Partial Public Class OperateHeadSet
     Private _mCtx As FT_SIM_CTX
     Private _CardThread As Threading.Thread
     ''' <summary>
-    ''' Only InitHeadSetCard sets this. While it is False, the workers only post FinishedCard and
-    ''' FinalHeadSetCard skips the native call.
+    ''' Only InitHeadSetCard sets this. While it is False, the workers only post the idle state and
+    ''' FinishedCard, and FinalHeadSetCard skips the native call.
     ''' </summary>
     Private mblnInitSuccess As Boolean
 #End Region
@@ -326,8 +328,8 @@ Partial Public Class OperateHeadSet
     End Sub
 
     ''' <summary>
-    ''' Uses the shared _mCtx. StopCard calls it after aborting the worker, and it does not check
-    ''' whether a connection exists.
+    ''' Uses the shared _mCtx. StopCard calls it after aborting the worker, and a worker when a step
+    ''' after its connect throws. It does not check whether a connection exists.
     ''' </summary>
     Private Sub DisConnect()
         Dim lngResult As Integer
@@ -367,6 +369,7 @@ Partial Public Class OperateHeadSet
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.读取电话号码})
         If mblnInitSuccess = False Then
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
         End If
@@ -378,6 +381,7 @@ Partial Public Class OperateHeadSet
         Try
             lngResult = FTSIM_Connect(_mCtx)
         Catch mExp As Exception
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
         End Try
@@ -408,7 +412,9 @@ Partial Public Class OperateHeadSet
             ' characters that stay in mPhone.
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
+            If mIsConnect > 0 Then DisConnect()
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
+            BeginInvoke(_FinishedCard)
             Exit Sub
         End Try
 
@@ -420,6 +426,8 @@ Partial Public Class OperateHeadSet
             Try
                 lngResult = FTSMS_SelectFile(mFileCtx1)
             Catch mExp As Exception
+                DisConnect()
+                BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
                 BeginInvoke(_FinishedCard)
                 Exit Sub
             End Try
@@ -509,6 +517,7 @@ Partial Public Class OperateHeadSet
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.读取电话号码})
         If mblnInitSuccess = False Then
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
         End If
@@ -518,6 +527,7 @@ Partial Public Class OperateHeadSet
         Try
             lngResult = FTSIM_Connect(_mCtx)
         Catch mExp As Exception
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
         End Try
@@ -544,7 +554,9 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
+            If mIsConnect > 0 Then DisConnect()
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
+            BeginInvoke(_FinishedCard)
             Exit Sub
         End Try
 
@@ -553,6 +565,8 @@ Partial Public Class OperateHeadSet
             Try
                 lngResult = FTADN_SelectFile(mADNCtx)
             Catch mExp As Exception
+                DisConnect()
+                BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
                 BeginInvoke(_FinishedCard)
                 Exit Sub
             End Try
@@ -612,6 +626,7 @@ Partial Public Class OperateHeadSet
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.写电话号码})
         If mblnInitSuccess = False Then
             BeginInvoke(_FinishedCard)
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End If
 
@@ -621,6 +636,7 @@ Partial Public Class OperateHeadSet
             lngResult = FTSIM_Connect(_mCtx)
         Catch mExp As Exception
             BeginInvoke(_FinishedCard)
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
         Select Case lngResult
@@ -646,6 +662,8 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
+            If mIsConnect > 0 Then DisConnect()
+            BeginInvoke(_FinishedCard)
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
@@ -655,7 +673,9 @@ Partial Public Class OperateHeadSet
             Try
                 lngResult = FTADN_SelectFile(mADNCtx)
             Catch mExp As Exception
+                DisConnect()
                 BeginInvoke(_FinishedCard)
+                BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
                 Exit Sub
             End Try
             Select Case lngResult
@@ -692,6 +712,11 @@ Partial Public Class OperateHeadSet
                     Catch mExp As Exception
                         Exit For
                     End Try
+                    ' A record that the card refuses stops this loop.
+                    If lngResult <> FE_SUCCESS Then
+                        MessageBox.Show("不能正确写入电话本", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit For
+                    End If
                     BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mADNCtx.nRecCount)})
                 Next
             Else
@@ -704,6 +729,10 @@ Partial Public Class OperateHeadSet
                     Catch mExp As Exception
                         Exit For
                     End Try
+                    If lngResult <> FE_SUCCESS Then
+                        MessageBox.Show("不能正确写入电话本", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit For
+                    End If
                     ' Progress is relative to the slot count. With 150 rows on 200 slots, this
                     ' loop stops near 75 and the blanking loop carries it on.
                     BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mADNCtx.nRecCount)})
@@ -719,6 +748,10 @@ Partial Public Class OperateHeadSet
                     Catch mExp As Exception
                         Exit For
                     End Try
+                    If lngResult <> FE_SUCCESS Then
+                        MessageBox.Show("不能正确写入电话本", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        Exit For
+                    End If
                     BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mADNCtx.nRecCount)})
                 Next
             End If
@@ -754,6 +787,7 @@ Partial Public Class OperateHeadSet
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.写短信})
         If mblnInitSuccess = False Then
             BeginInvoke(_FinishedCard)
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End If
 
@@ -763,6 +797,7 @@ Partial Public Class OperateHeadSet
             lngResult = FTSIM_Connect(_mCtx)
         Catch mExp As Exception
             BeginInvoke(_FinishedCard)
+            BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
         Select Case lngResult
@@ -785,6 +820,8 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
+            If mIsConnect > 0 Then DisConnect()
+            BeginInvoke(_FinishedCard)
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
@@ -794,7 +831,9 @@ Partial Public Class OperateHeadSet
             Try
                 lngResult = FTSMS_SelectFile(mFileCtx)
             Catch mExp As Exception
+                DisConnect()
                 BeginInvoke(_FinishedCard)
+                BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
                 Exit Sub
             End Try
             Select Case lngResult
@@ -842,6 +881,11 @@ Partial Public Class OperateHeadSet
                 Catch mExp As Exception
                     Exit For
                 End Try
+                ' A record that the card refuses stops the writing.
+                If lngResult <> FE_SUCCESS Then
+                    MessageBox.Show("不能正确写入短消息", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    Exit For
+                End If
                 BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mFileCtx.nRecCount)})
             Next
         End If
@@ -922,10 +966,10 @@ Partial Public Class OperateHeadSet
     ''' 暂停操作
     ''' </summary>
     Public Sub StopCard()
-        ' Idle means there is nothing to stop. Otherwise _CardThread must be non-null, since it is
-        ' used without a check.
+        ' Idle means there is nothing to stop. A state posted by a worker that an earlier stop
+        ' ended can leave no thread here.
         If DrataLioOperate = EnumOpterate.无 Then Exit Sub
-        If _CardThread.IsAlive Then
+        If Not _CardThread Is Nothing AndAlso _CardThread.IsAlive Then
             ' Abort raises ThreadAbortException in the worker, so its own disconnect and final
             ' posts may not run. Join waits for it to end; the disconnect and FinishedCard post
             ' are then done here.

@@ -10,6 +10,8 @@ Public Class PhoneForm
 
 
     Private ParentWindow As MainForm
+    ' The filter that the tree's selection last set, put back whenever the panel is shown.
+    Private _mRowFilter As String = "colIsWrite"
 
     Private Sub PhoneInfo_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         InitPhoneGrid()
@@ -162,12 +164,14 @@ Public Class PhoneForm
     End Sub
 
     Public Sub OnChangeUserCode()
-        DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = "colIDMange= " & DrataLioFormInfo.mID & " and colIsWrite "
+        _mRowFilter = "colIDMange= " & DrataLioFormInfo.mID & " and colIsWrite "
+        DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = _mRowFilter
         ParentWindow.OnChangeViewCount(DrataLioManageInfo.m_TablePhone.DefaultView.Count)
     End Sub
 
     Public Sub OnUnChangeUserCode()
-        DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = "colIsWrite"
+        _mRowFilter = "colIsWrite"
+        DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = _mRowFilter
         ParentWindow.OnChangeViewCount(DrataLioManageInfo.m_TablePhone.DefaultView.Count)
     End Sub
 
@@ -177,9 +181,10 @@ Public Class PhoneForm
 
     Private Sub PhoneInfo_VisibleChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.VisibleChanged
         If Me.Visible Then
-            ' Any filter set elsewhere is replaced here whenever visibility changes. Hiding the
-            ' panel clears the filter.
-            DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = "colIDPhoneType = 1 "
+            ' Showing the panel puts its filter back and counts its rows. Hiding the panel clears
+            ' the filter.
+            DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = _mRowFilter
+            ParentWindow.OnChangeViewCount(DrataLioManageInfo.m_TablePhone.DefaultView.Count)
         Else
             DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter = ""
         End If

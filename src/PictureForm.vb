@@ -181,8 +181,15 @@ Public Class PictureForm
       DrataLioManageInfo.GetPicInfo(curID)
       DrataLioManageInfo.GetMangeInfo(DrataLioPic.mMangeID)
       ReadToForm()
+      ' Freeing the previous bitmap also unlocks its file.
+      If Not PictureBox1.Image Is Nothing Then PictureBox1.Image.Dispose()
       If DrataLioPic.mPath <> "" Then
-        curPic = New System.Drawing.Bitmap(DrataLioPic.mPath)
+        ' A file that was moved or deleted shows no picture.
+        Try
+          curPic = New System.Drawing.Bitmap(DrataLioPic.mPath)
+        Catch ex As Exception
+          curPic = Nothing
+        End Try
         PictureBox1.SizeMode = PictureBoxSizeMode.StretchImage
         PictureBox1.Image = curPic
       Else

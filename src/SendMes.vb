@@ -53,16 +53,19 @@ Public Class SendMes
         ' nothing is sent and the dialog stays open.
         If Len(cGateWay) > 0 And Len(cUserName) > 0 And Len(cPhone) > 0 And Len(cContent) > 0 Then
             ' The last three characters of the gateway entry give the per-message limit, so an
-            ' entry ending in "070" gives 70.
-            Dim nMaxCount As Integer = CInt(cmbGateway.Text.Substring(cmbGateway.Text.Length - 3))
-            If cContent.Length > nMaxCount Then
+            ' entry ending in "070" gives 70. An entry that does not end in three digits sets no
+            ' limit.
+            Dim nMaxCount As Integer
+            If Integer.TryParse(Strings.Right(cmbGateway.Text, 3), nMaxCount) AndAlso cContent.Length > nMaxCount Then
                 ' Answering No cancels the send and leaves the dialog open for editing.
                 If (MessageBox.Show("你的内容超过了" & nMaxCount & "个汉字,将分多条发送,继续么?", "系统提示", MessageBoxButtons.YesNo, MessageBoxIcon.Information) <> Windows.Forms.DialogResult.Yes) Then
                     Return
                 End If
             End If
             cResult = SendSms(cGateWay, cUserName, cPassword, cPhone, cContent, cNickName, cExtent)
-            Me.DialogResult = DialogResult.OK
+            ' The gateway's reply is shown; only one that reports the message sent closes the dialog.
+            lblError.Text = cResult
+            If Strings.Left(cResult, 4) = "发送成功" Then Me.DialogResult = DialogResult.OK
         End If
     End Sub
 
@@ -140,7 +143,7 @@ Public Class SendMes
         Dim s As String = cmbGateway.Text
         Dim rStr As String
         If Not s = "" Then
-            rStr = s.Substring(s.Length - 3)
+            rStr = Strings.Right(s, 3)
             lblError.Text = "单条最大字符数:" & rStr
         End If
     End Sub

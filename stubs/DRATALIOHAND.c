@@ -23,6 +23,7 @@
 #define FE_CONNECT ((int)0xA0000005)
 #define FE_WRITE ((int)0xA0000009)
 #define FE_NO_CARD ((int)0xA000000A)
+#define FE_WRONGNUM ((int)0xA0000105)
 
 typedef struct { int dwSize; unsigned char RFU[64]; } FT_SIM_CTX;
 typedef struct { int dwSize; int nRecCount; int nRecSize; unsigned char RFU[64]; } FT_FILE_CTX;
@@ -290,13 +291,25 @@ int FTADN_ReadItemW(FT_ADN_ITEMW *item)
     return FE_SUCCESS;
 }
 
+/* A phone-book record holds at most 20 dialling digits (0-9 * #) after an optional +. */
+static int dialable(const char *num)
+{
+    int n = 0;
+    if (*num == '+') num++;
+    for (; *num; num++, n++)
+        if (!strchr("0123456789*#", *num)) return 0;
+    return n <= 20;
+}
+
 int FTADN_WriteItemW(FT_ADN_ITEMW *item)
 {
     if (!connected) return FE_CONNECT;
     if (item->Index < 0 || item->Index >= adn_count) return FE_PARAM;
+    char *num = from_utf16(item->Num, 512);
+    if (!dialable(num)) { free(num); return FE_WRONGNUM; }
     free(adn[item->Index].name); free(adn[item->Index].num);
     adn[item->Index].name = from_utf16(item->Name, 256);
-    adn[item->Index].num = from_utf16(item->Num, 512);
+    adn[item->Index].num = num;
     return FE_SUCCESS;
 }
 

@@ -1,3 +1,5 @@
+Imports System.Reflection
+
 Public Class CardAndSmsTests
 
     Private Function WriteCard(Optional ByVal mMoreLines As String = "") As String
@@ -132,9 +134,42 @@ Public Class CardAndSmsTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub CardWorkAfterTheReaderFailedToStartEndsIdle()
+        WriteCard()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            ' As InitHeadSetCard leaves it when the reader does not start.
+            GetType(OperateHeadSet).GetField("mblnInitSuccess", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(mForm._OperateHeadSet, False)
+            mForm.ButPhone.PerformClick()
+            ClickToolBar(mForm, "读手机卡")
+            Pump(Function() mForm._PhoneForm.DataGrid1.DataSource IsNot Nothing)
+            WaitForCard(mForm)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub WritingANumberTheCardRefusesSaysSo()
+        WriteCard()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            DrataLioManageInfo.AddPhone("钱七", "0755-88886666", True)
+            mForm.ButPhone.PerformClick()
+            Dim mMessage As Func(Of String) = AnswerMessage()
+            ClickToolBar(mForm, "写手机卡")
+            Pump(Function() mMessage() IsNot Nothing)
+            Assert.Contains("不能正确写入电话本", mMessage())
+            WaitForCard(mForm)
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
     Private Function SetUpGateway() As String
         Dim mList As String = TempFile("gateways.txt")
-        File.WriteAllText(mList, "sina.com        070" & vbLf & "onest.net       140" & vbLf)
+        File.WriteAllText(mList, "sina.com        070" & vbLf & "onest.net       140" & vbLf & "263.net" & vbLf)
         Environment.SetEnvironmentVariable("KKSTAR_SMS_GATEWAYS", mList)
         Dim mOutbox As String = TempFile("outbox.txt")
         Environment.SetEnvironmentVariable("KKSTAR_SMS_OUTBOX", mOutbox)
@@ -149,7 +184,7 @@ Public Class CardAndSmsTests
             mForm.ButMes.PerformClick()
             Dim mPanel As MessageForm = mForm._MessageForm
             mPanel.XpButton1.PerformClick()
-            Assert.Equal(2, mPanel.cmbGateway.Items.Count)
+            Assert.Equal(3, mPanel.cmbGateway.Items.Count)
             mPanel.cmbGateway.SelectedIndex = 0
             mPanel.txtUserName.Text = "user"
             mPanel.txtPhone.Text = "13900000009"
@@ -157,6 +192,10 @@ Public Class CardAndSmsTests
             mPanel.Button1.PerformClick()
             Assert.Contains("发送成功", mPanel.lblError.Text)
             Assert.Contains("13900000009", File.ReadAllText(mOutbox))
+            ' An entry with no limit is sent whole; the gateway's refusal is shown.
+            mPanel.cmbGateway.SelectedIndex = 2
+            mPanel.Button1.PerformClick()
+            Assert.Contains("发送失败", mPanel.lblError.Text)
         Finally
             CloseProgram(mForm)
         End Try
@@ -181,7 +220,13 @@ Public Class CardAndSmsTests
                        mSend.txtPhone.Text = ""
                        mSend.Button1.PerformClick()
                        Assert.False(File.Exists(mOutbox))
+                       ' A send that the gateway refuses keeps the dialog open and shows why.
                        mSend.txtPhone.Text = "13011110000"
+                       mSend.cmbGateway.SelectedIndex = 2
+                       mSend.Button1.PerformClick()
+                       Assert.Equal(DialogResult.None, mSend.DialogResult)
+                       Assert.Contains("发送失败", mSend.lblError.Text)
+                       mSend.cmbGateway.SelectedIndex = 1
                        mSend.Button1.PerformClick()
                        mSent = mSend.DialogResult
                    End Sub)

@@ -20,6 +20,21 @@ Public Class MainFormTests
     End Sub
 
     <Fact>
+    Public Sub StartWithAnUnreadableCityFileListsNoProvince()
+        Dim mCityFile As String = Path.Combine(Path.GetDirectoryName(GetType(MainForm).Assembly.Location), "CityInfo.bin")
+        Dim mSaved() As Byte = File.ReadAllBytes(mCityFile)
+        Dim mForm As MainForm = Nothing
+        Try
+            File.WriteAllText(mCityFile, "not a city list")
+            mForm = StartProgram()
+            Assert.Empty(mForm._InformationForm.ComProvince.Items)
+        Finally
+            File.WriteAllBytes(mCityFile, mSaved)
+            If mForm IsNot Nothing Then CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub EachMainWorkButtonShowsItsPanelAndToolbar()
         Dim mForm As MainForm = StartProgram()
         Try
@@ -63,11 +78,16 @@ Public Class MainFormTests
         Dim mForm As MainForm = StartProgram()
         Try
             DrataLioManageInfo.AddPhone("远航信息", "0755123", True)
+            DrataLioManageInfo.AddPhone("郑十", "13011110000", True)
             mForm.InitTreeView()
             mForm.TreeView1.SelectedNode = FindNode(mForm.TreeView1.Nodes, "人员分组\商务\远航信息")
             Assert.Equal("远航信息", mForm._InformationForm.TxTName.Text)
             Assert.Equal("0755123", mForm._InformationForm.TxtWritePhone.Text)
             Assert.Equal("colIDMange= " & DrataLioFormInfo.mID & " and colIsWrite ", DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter)
+            ' The phone panel, shown afterwards, lists that contact's numbers alone.
+            mForm.ButPhone.PerformClick()
+            Assert.Equal("colIDMange= " & DrataLioFormInfo.mID & " and colIsWrite ", DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter)
+            Assert.Equal("记录数: 1", mForm.StatusBarPanel3.Text)
             mForm.TreeView1.SelectedNode = FindNode(mForm.TreeView1.Nodes, "人员分组\商务")
             Assert.Equal("colIsWrite", DrataLioManageInfo.m_TablePhone.DefaultView.RowFilter)
         Finally

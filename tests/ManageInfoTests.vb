@@ -119,6 +119,45 @@ Public Class ManageInfoTests
     End Sub
 
     <Fact>
+    Public Sub ChoosingAPictureShowsItOrNoneWhenItsFileIsGone()
+        Dim mImage As String = TempFile("shown.png")
+        Call New Bitmap(4, 4).Save(mImage)
+        Dim mForm As MainForm = StartProgram()
+        Try
+            Dim mID As Integer = DrataLioManageInfo.FindMangeID("星河电子")
+            DrataLioManageInfo.m_TablePic.Rows.Add(Nothing, mImage, Now, "", 1, mID)
+            DrataLioManageInfo.m_TablePic.Rows.Add(Nothing, TempFile("gone.png"), Now, "", 1, mID)
+            mForm.ButPic.PerformClick()
+            Dim mPanel As PictureForm = mForm._PictureForm
+            mPanel.DataGrid3.CurrentCell = New DataGridCell(1, 1)
+            Assert.Null(mPanel.PictureBox1.Image)
+            mPanel.DataGrid3.CurrentCell = New DataGridCell(0, 1)
+            Assert.NotNull(mPanel.PictureBox1.Image)
+        Finally
+            CloseProgram(mForm)
+            ' Mono's file dialogs, which later tests open here, hang making thumbnails of images.
+            File.Delete(mImage)
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub DeletingAGroupDeletesItsSubgroupsButNotGroupsThatShareItsStart()
+        Dim mForm As MainForm = StartProgram()
+        Try
+            With DrataLioManageInfo
+                .AddGroupType("人员分组\同学\大学")
+                .AddGroupType("人员分组\同学会")
+                .DelGroupAndGroupTypeByNode(.FindGroupIDType("人员分组\同学"))
+                Assert.Equal(-1, .FindGroupIDType("人员分组\同学"))
+                Assert.Equal(-1, .FindGroupIDType("人员分组\同学\大学"))
+                Assert.NotEqual(-1, .FindGroupIDType("人员分组\同学会"))
+            End With
+        Finally
+            CloseProgram(mForm)
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub PickingCityWhileEditingFillsItsPostCode()
         Dim mForm As MainForm = StartProgram()
         Try
@@ -132,6 +171,9 @@ Public Class ManageInfoTests
             ClickToolBar(mForm, "保存")
             Assert.Equal("518000", DrataLioFormInfo.mPostCode)
             Assert.Equal("深圳", DrataLioFormInfo.mCity)
+            ' With no city chosen the post code stays.
+            mCard.ComCity.SelectedIndex = -1
+            Assert.Equal("518000", mCard.TxtPostCode.Text)
         Finally
             CloseProgram(mForm)
         End Try
