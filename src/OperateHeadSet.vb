@@ -79,7 +79,7 @@ Partial Public Class OperateHeadSet
         ''' 64-byte RFU block that is 68 bytes.
         ''' </summary>
         Public dwSize As Integer
-        <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=FT_SIM_CTX_RFU_SIZE)> Public RFU() As Byte
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=FT_SIM_CTX_RFU_SIZE)> Public RFU() As Byte
     End Structure
     ''' <summary>
     '   SIM的PIN码信息结构定义
@@ -99,11 +99,7 @@ Partial Public Class OperateHeadSet
         Dim dwSize As Integer                                   ''//结构的大小
         Dim nRecCount As Integer                                ''//文件的记录数
         Dim nRecSize As Integer                                 ''//文件的记录大小
-        ''' <summary>
-        ''' This is sized with FT_SIM_CTX_RFU_SIZE. Both RFU constants are 64, so the struct is 3 ×
-        ''' 4 + 64 = 76 bytes either way.
-        ''' </summary>
-        <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.ByValArray, SizeConst:=FT_SIM_CTX_RFU_SIZE)> Public RFU() As Byte
+        <MarshalAs(UnmanagedType.ByValArray, SizeConst:=FT_FILE_CTX_RFU_SIZE)> Public RFU() As Byte
     End Structure
     ''' <summary>
     '   通知数据结构定义
@@ -271,7 +267,7 @@ Partial Public Class OperateHeadSet
 
     '取手机卡手机号
 
-    Public Declare Auto Function FTPhoneNumber Lib "DRATALIOHAND.dll" (<System.Runtime.InteropServices.InAttribute(), System.Runtime.InteropServices.OutAttribute()> ByVal strChar() As Byte) As Integer
+    Public Declare Auto Function FTPhoneNumber Lib "DRATALIOHAND.dll" (<InAttribute(), OutAttribute()> ByVal strChar() As Byte) As Integer
 
 #End Region
 #End Region
@@ -320,9 +316,8 @@ Partial Public Class OperateHeadSet
         ' FTSIM_Final is called only after a successful FTSIM_Init. Its errors are swallowed; it
         ' runs during handle teardown.
         If mblnInitSuccess = False Then Exit Sub
-        Dim l As Integer
         Try
-            l = FTSIM_Final()
+            FTSIM_Final()
         Catch mExp As Exception
         End Try
     End Sub
@@ -332,9 +327,8 @@ Partial Public Class OperateHeadSet
     ''' after its connect throws. It does not check whether a connection exists.
     ''' </summary>
     Private Sub DisConnect()
-        Dim lngResult As Integer
         Try
-            lngResult = FTSIM_Disconnect(_mCtx)
+            FTSIM_Disconnect(_mCtx)
         Catch mExp As Exception
         End Try
     End Sub
@@ -362,8 +356,7 @@ Partial Public Class OperateHeadSet
         ' connect, read the card's own number, select the SMS file, read each record, then
         ' disconnect.
         Dim lngResult As Integer
-        Dim mFileCtx1 As New FT_FILE_CTX
-        Dim mFileCtx2 As New FT_FILE_CTX
+        Dim mSMSCtx As New FT_FILE_CTX
         Dim mPhone As String
 
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
@@ -376,7 +369,7 @@ Partial Public Class OperateHeadSet
 
         ' Stage counter: 0 = not connected, 1 = connected, 2 = file selected. Reaching 1 is what
         ' makes the final disconnect run.
-        Dim mIsConnect As Integer = 0
+        Dim mStage As Integer = 0
         _mCtx.dwSize = Marshal.SizeOf(_mCtx)
         Try
             lngResult = FTSIM_Connect(_mCtx)
@@ -387,7 +380,7 @@ Partial Public Class OperateHeadSet
         End Try
         Select Case lngResult
             Case FE_SUCCESS
-                mIsConnect += 1
+                mStage += 1
             Case FE_INIT
                 MessageBox.Show("初始化卡失败", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Case FE_NO_CARD
@@ -412,7 +405,7 @@ Partial Public Class OperateHeadSet
             ' characters that stay in mPhone.
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
-            If mIsConnect > 0 Then DisConnect()
+            If mStage > 0 Then DisConnect()
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
@@ -420,11 +413,11 @@ Partial Public Class OperateHeadSet
 
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
         BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.读取短信})
-        If mIsConnect >= 1 Then
-            mIsConnect = 1
-            mFileCtx1.dwSize = Marshal.SizeOf(mFileCtx1)
+        If mStage >= 1 Then
+            mStage = 1
+            mSMSCtx.dwSize = Marshal.SizeOf(mSMSCtx)
             Try
-                lngResult = FTSMS_SelectFile(mFileCtx1)
+                lngResult = FTSMS_SelectFile(mSMSCtx)
             Catch mExp As Exception
                 DisConnect()
                 BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
@@ -433,7 +426,7 @@ Partial Public Class OperateHeadSet
             End Try
             Select Case lngResult
                 Case FE_SUCCESS
-                    mIsConnect += 1
+                    mStage += 1
                 Case FE_DIR_NOT_FOUND
                     MessageBox.Show("短消息目录不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case FE_FILE_NOT_FOUND
@@ -443,17 +436,16 @@ Partial Public Class OperateHeadSet
             End Select
             ' This is posted even when the select failed. The count is then whatever the call left
             ' in nRecCount, or 0 if it wrote nothing.
-            BeginInvoke(_ShowCardCountAndNum, New Object() {mFileCtx1.nRecCount, mPhone})
+            BeginInvoke(_ShowCardCountAndNum, New Object() {mSMSCtx.nRecCount, mPhone})
 
         End If
 
-        If mIsConnect = 2 Then
-            Dim sms As New FT_SMS_ITEMW
-            Dim ItemW As FT_SMS_ITEMW = sms
+        If mStage = 2 Then
+            Dim ItemW As New FT_SMS_ITEMW
             ' dwSize is set once and the same struct is reused for every record; only Index
             ' changes per call.
             ItemW.dwSize = Marshal.SizeOf(ItemW)
-            For i As Integer = 0 To mFileCtx1.nRecCount - 1
+            For i As Integer = 0 To mSMSCtx.nRecCount - 1
                 ItemW.Index = i
                 Try
                     lngResult = FTSMS_ReadItemW(ItemW)
@@ -488,11 +480,11 @@ Partial Public Class OperateHeadSet
                 ' CInt rounds the Double quotient. The loop runs only when nRecCount ≥ 1, so there
                 ' is no division by zero. With 250 records, i = 249 gives 99.6 → 100, but with 10
                 ' records the last value is 90.
-                BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mFileCtx1.nRecCount)})
+                BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mSMSCtx.nRecCount)})
             Next
         End If
         ' Disconnects only if the connect succeeded; a failed select still disconnects.
-        If mIsConnect > 0 Then
+        If mStage > 0 Then
             Try
                 lngResult = FTSIM_Disconnect(_mCtx)
             Catch mExp As Exception
@@ -511,7 +503,6 @@ Partial Public Class OperateHeadSet
     Private Sub ReadCardPhone()
         Dim lngResult As Integer
         Dim mADNCtx As FT_FILE_CTX = New FT_FILE_CTX
-        Dim mFileCtx1 As FT_FILE_CTX = New FT_FILE_CTX
         Dim mPhone As String = ""
 
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
@@ -522,7 +513,7 @@ Partial Public Class OperateHeadSet
             Exit Sub
         End If
 
-        Dim mIsConnect As Integer = 0
+        Dim mStage As Integer = 0
         _mCtx.dwSize = Marshal.SizeOf(_mCtx)
         Try
             lngResult = FTSIM_Connect(_mCtx)
@@ -533,7 +524,7 @@ Partial Public Class OperateHeadSet
         End Try
         Select Case lngResult
             Case FE_SUCCESS
-                mIsConnect += 1
+                mStage += 1
             Case FE_INIT
                 MessageBox.Show("初始化卡失败", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Case FE_NO_CARD
@@ -554,13 +545,13 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
-            If mIsConnect > 0 Then DisConnect()
+            If mStage > 0 Then DisConnect()
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             BeginInvoke(_FinishedCard)
             Exit Sub
         End Try
 
-        If mIsConnect = 1 Then
+        If mStage = 1 Then
             mADNCtx.dwSize = Marshal.SizeOf(mADNCtx)
             Try
                 lngResult = FTADN_SelectFile(mADNCtx)
@@ -572,7 +563,7 @@ Partial Public Class OperateHeadSet
             End Try
             Select Case lngResult
                 Case FE_SUCCESS
-                    mIsConnect += 1
+                    mStage += 1
                 Case FE_DIR_NOT_FOUND
                     MessageBox.Show("电话本目录不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case FE_FILE_NOT_FOUND
@@ -583,9 +574,8 @@ Partial Public Class OperateHeadSet
             BeginInvoke(_ShowCardCountAndNum, New Object() {mADNCtx.nRecCount, mPhone})
         End If
 
-        If mIsConnect = 2 Then
-            Dim ADNI As New FT_ADN_ITEMW
-            Dim ItemW As FT_ADN_ITEMW = ADNI
+        If mStage = 2 Then
+            Dim ItemW As New FT_ADN_ITEMW
             ItemW.dwSize = Marshal.SizeOf(ItemW)
             For i As Integer = 0 To mADNCtx.nRecCount - 1
                 ItemW.Index = i
@@ -603,7 +593,7 @@ Partial Public Class OperateHeadSet
                 BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mADNCtx.nRecCount)})
             Next
         End If
-        If mIsConnect > 0 Then
+        If mStage > 0 Then
             Try
                 lngResult = FTSIM_Disconnect(_mCtx)
             Catch mExp As Exception
@@ -618,7 +608,6 @@ Partial Public Class OperateHeadSet
         ' by position. It then blanks the remaining slots.
         Dim lngResult As Integer
         Dim mADNCtx As FT_FILE_CTX = New FT_FILE_CTX
-        Dim mFileCtx As FT_FILE_CTX = New FT_FILE_CTX
 
         Dim mPhone As String
 
@@ -630,7 +619,7 @@ Partial Public Class OperateHeadSet
             Exit Sub
         End If
 
-        Dim mIsConnect As Integer = 0
+        Dim mStage As Integer = 0
         _mCtx.dwSize = Marshal.SizeOf(_mCtx)
         Try
             lngResult = FTSIM_Connect(_mCtx)
@@ -641,7 +630,7 @@ Partial Public Class OperateHeadSet
         End Try
         Select Case lngResult
             Case FE_SUCCESS
-                mIsConnect += 1
+                mStage += 1
             Case FE_INIT
                 MessageBox.Show("初始化卡失败", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Case FE_NO_CARD
@@ -662,13 +651,13 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
-            If mIsConnect > 0 Then DisConnect()
+            If mStage > 0 Then DisConnect()
             BeginInvoke(_FinishedCard)
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
 
-        If mIsConnect = 1 Then
+        If mStage = 1 Then
             mADNCtx.dwSize = Marshal.SizeOf(mADNCtx)
             Try
                 lngResult = FTADN_SelectFile(mADNCtx)
@@ -680,7 +669,7 @@ Partial Public Class OperateHeadSet
             End Try
             Select Case lngResult
                 Case FE_SUCCESS
-                    mIsConnect += 1
+                    mStage += 1
                 Case FE_DIR_NOT_FOUND
                     MessageBox.Show("电话本目录不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case FE_FILE_NOT_FOUND
@@ -691,9 +680,8 @@ Partial Public Class OperateHeadSet
             BeginInvoke(_ShowCardCountAndNum, New Object() {mADNCtx.nRecCount, mPhone})
         End If
 
-        If mIsConnect = 2 Then
-            Dim ADNI As New FT_ADN_ITEMW
-            Dim ItemW As FT_ADN_ITEMW = ADNI
+        If mStage = 2 Then
+            Dim ItemW As New FT_ADN_ITEMW
             ItemW.dwSize = Marshal.SizeOf(ItemW)
             ' The filter is just the Boolean column name, so it selects rows where colIsWrite is
             ' True. colName and colPhoneCode are converted to String outside the Try, so they must
@@ -764,7 +752,7 @@ Partial Public Class OperateHeadSet
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
         End Try
 
-        If mIsConnect > 0 Then
+        If mStage > 0 Then
             Try
                 lngResult = FTSIM_Disconnect(_mCtx)
             Catch mExp As Exception
@@ -780,7 +768,7 @@ Partial Public Class OperateHeadSet
         ' Writes every Msg row with colIsWrite True to the card's SMS store, one slot per row by
         ' position, and blanks the slots after the last row. The library has no SMS flush.
         Dim lngResult As Integer
-        Dim mFileCtx As FT_FILE_CTX = New FT_FILE_CTX
+        Dim mSMSCtx As FT_FILE_CTX = New FT_FILE_CTX
         Dim mPhone As String
 
         BeginInvoke(_SetStatusBarProgress, New Object() {0})
@@ -791,7 +779,7 @@ Partial Public Class OperateHeadSet
             Exit Sub
         End If
 
-        Dim mIsConnect As Integer = 0
+        Dim mStage As Integer = 0
         _mCtx.dwSize = Marshal.SizeOf(_mCtx)
         Try
             lngResult = FTSIM_Connect(_mCtx)
@@ -802,7 +790,7 @@ Partial Public Class OperateHeadSet
         End Try
         Select Case lngResult
             Case FE_SUCCESS
-                mIsConnect += 1
+                mStage += 1
             Case FE_INIT
                 MessageBox.Show("初始化卡失败", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Case FE_NO_CARD
@@ -820,16 +808,16 @@ Partial Public Class OperateHeadSet
             FTPhoneNumber(Nums)
             mPhone = System.Text.Encoding.Default.GetString(Nums)
         Catch mExp As Exception
-            If mIsConnect > 0 Then DisConnect()
+            If mStage > 0 Then DisConnect()
             BeginInvoke(_FinishedCard)
             BeginInvoke(_ControlShowSysState, New Object() {EnumOpterate.无})
             Exit Sub
         End Try
 
-        If mIsConnect = 1 Then
-            mFileCtx.dwSize = Marshal.SizeOf(mFileCtx)
+        If mStage = 1 Then
+            mSMSCtx.dwSize = Marshal.SizeOf(mSMSCtx)
             Try
-                lngResult = FTSMS_SelectFile(mFileCtx)
+                lngResult = FTSMS_SelectFile(mSMSCtx)
             Catch mExp As Exception
                 DisConnect()
                 BeginInvoke(_FinishedCard)
@@ -838,7 +826,7 @@ Partial Public Class OperateHeadSet
             End Try
             Select Case lngResult
                 Case FE_SUCCESS
-                    mIsConnect += 1
+                    mStage += 1
                 Case FE_DIR_NOT_FOUND
                     MessageBox.Show("短消息目录不存在", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 Case FE_FILE_NOT_FOUND
@@ -846,16 +834,16 @@ Partial Public Class OperateHeadSet
                 Case Else
                     MessageBox.Show("不能正确读取短消息，请重起本程序", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             End Select
-            BeginInvoke(_ShowCardCountAndNum, New Object() {mFileCtx.nRecCount, mPhone})
+            BeginInvoke(_ShowCardCountAndNum, New Object() {mSMSCtx.nRecCount, mPhone})
         End If
 
-        If mIsConnect = 2 Then
+        If mStage = 2 Then
             Dim ItemW As New FT_SMS_ITEMW
             Dim mTime As DateTime
             ItemW.dwSize = Marshal.SizeOf(ItemW)
             Dim mRows() As Data.DataRow = DrataLioManageInfo.m_DataSet.Tables("Msg").Select("colIsWrite")
             ' Rows past the slot count are dropped, as in WriteCardPhone.
-            For i As Integer = 0 To mFileCtx.nRecCount - 1
+            For i As Integer = 0 To mSMSCtx.nRecCount - 1
                 ItemW.Index = i
                 If i < mRows.Length Then
                     ItemW.Num = mRows(i).Item("colPhone")
@@ -886,11 +874,11 @@ Partial Public Class OperateHeadSet
                     MessageBox.Show("不能正确写入短消息", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit For
                 End If
-                BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mFileCtx.nRecCount)})
+                BeginInvoke(_SetStatusBarProgress, New Object() {CInt(i * 100 / mSMSCtx.nRecCount)})
             Next
         End If
 
-        If mIsConnect > 0 Then
+        If mStage > 0 Then
             Try
                 lngResult = FTSIM_Disconnect(_mCtx)
             Catch mExp As Exception
