@@ -352,39 +352,38 @@ Public Class ManageInfo
         Dim mInfo As stuMangeInfo
 
 
-        ' Fixed IDs: 1 is the card-written number, 2/3 are the main mobile and office numbers, 4
-        ' is fax, and 5–7 are home, mobile and office. AddPhone(name, phone, flag) always uses
-        ' type 1.
+        ' The IDs are the EnumRelation values of the phone types. AddPhone(name, phone, flag)
+        ' always uses 写卡电话.
         With m_TablePhoneType.DefaultView
             mRowView = .AddNew
-            mRowView.Item("colID") = 1
+            mRowView.Item("colID") = EnumRelation.写卡电话
             mRowView.Item("colTypeName") = "写卡电话"
             mRowView.EndEdit()
             mRowView = .AddNew
-            mRowView.Item("colID") = 5
+            mRowView.Item("colID") = EnumRelation.住宅电话
             mRowView.Item("colTypeName") = "住宅电话"
             mRowView.EndEdit()
 
             mRowView = .AddNew
-            mRowView.Item("colID") = 2
+            mRowView.Item("colID") = EnumRelation.移动电话主
             mRowView.Item("colTypeName") = "移动电话(主)"
             mRowView.EndEdit()
             mRowView = .AddNew
-            mRowView.Item("colID") = 6
+            mRowView.Item("colID") = EnumRelation.移动电话
             mRowView.Item("colTypeName") = "移动电话"
             mRowView.EndEdit()
 
             mRowView = .AddNew
-            mRowView.Item("colID") = 3
+            mRowView.Item("colID") = EnumRelation.公司电话主
             mRowView.Item("colTypeName") = "公司电话(主)"
             mRowView.EndEdit()
             mRowView = .AddNew
-            mRowView.Item("colID") = 7
+            mRowView.Item("colID") = EnumRelation.公司电话
             mRowView.Item("colTypeName") = "公司电话"
             mRowView.EndEdit()
 
             mRowView = .AddNew
-            mRowView.Item("colID") = 4
+            mRowView.Item("colID") = EnumRelation.传真
             mRowView.Item("colTypeName") = "传真"
             mRowView.EndEdit()
         End With
@@ -558,7 +557,7 @@ Public Class ManageInfo
                 mRowView.Item("colPhoneCode") = mPhone
                 mRowView.Item("colName") = mName
                 mRowView.Item("colIsWrite") = blnIsWrite
-                mRowView.Item("colIDPhoneType") = 1
+                mRowView.Item("colIDPhoneType") = EnumRelation.写卡电话
                 mRowView.EndEdit()
             Catch ex As Exception
                 mRowView.CancelEdit()
@@ -1089,7 +1088,7 @@ Public Class ManageInfo
     Public Sub GetMangeInfo(ByVal mMangeID As Integer)
         '查询出的联系人记录
         Dim drs As DataRow()
-        Dim mRowView As DataRowView, i As Integer
+        Dim mRowView As DataRowView
         Dim mViewPhone As DataView
         Dim mRowViewresult As DataRowView()
         Dim mMangeInfo As New stuMangeInfo
@@ -1152,7 +1151,7 @@ Public Class ManageInfo
     Public Sub GetMangeInfo(ByVal mMangeName As String)
         '查询出的联系人记录
         Dim drs As DataRow()
-        Dim mRowView As DataRowView, i As Integer
+        Dim mRowView As DataRowView
         Dim mViewPhone As DataView
         Dim mRowViewresult As DataRowView()
         Dim mMangeInfo As New stuMangeInfo
@@ -1209,7 +1208,7 @@ Public Class ManageInfo
         DrataLioFormInfo = mMangeInfo
     End Sub
 
-    Public Sub GetMangeInfoByid(ByVal mSize As Integer)
+    Public Sub GetMangeInfoByid(ByVal mDirection As Integer)
         '按位置浏览联系人记录
         Dim mView As DataView
         mView = m_TableMangeInfo.DefaultView
@@ -1220,7 +1219,7 @@ Public Class ManageInfo
         mView.Sort = "colID"
         Dim I As Integer
         I = mView.Find(DrataLioFormInfo.mID)
-        Select Case mSize
+        Select Case mDirection
             Case 0
                 DrataLioFormInfo.mID = mView.Item(0).Item("colID")
                 GetMangeInfo(DrataLioFormInfo.mID)
@@ -1896,37 +1895,22 @@ Public Class ManageInfo
         Dim mData As ArrayList, I As Integer
         SerializeData = True
         Try
-            Dim mArray As Object()
-            Dim mArrayMsg As Object()
-            Dim mArrayPhone As Object()
-            Dim mArrayPhoneType As Object()
-            Dim mArrayGroup As Object()
-            Dim mArrayGroupType As Object()
-            Dim mArrayPic As Object()
-            Dim mArrayPicType As Object()
-
-            Dim mArrayAwake As Object()
-            Dim mArrayAffair As Object()
-
             mData = New ArrayList
             For I = 0 To m_TableMangeInfo.Rows.Count - 1
-                mArray = m_TableMangeInfo.Rows(I).ItemArray
-                mData.Add(mArray)
+                mData.Add(m_TableMangeInfo.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
             mData = New ArrayList
 
             For I = 0 To m_TableMsg.Rows.Count - 1
-                mArrayMsg = m_TableMsg.Rows(I).ItemArray
-                mData.Add(mArrayMsg)
+                mData.Add(m_TableMsg.Rows(I).ItemArray)
             Next
 
             mSerializer.Serialize(mStream, mData)
             mData = New ArrayList
 
             For I = 0 To m_TablePhone.Rows.Count - 1
-                mArrayPhone = m_TablePhone.Rows(I).ItemArray
-                mData.Add(mArrayPhone)
+                mData.Add(m_TablePhone.Rows(I).ItemArray)
             Next
 
             mSerializer.Serialize(mStream, mData)
@@ -1938,8 +1922,7 @@ Public Class ManageInfo
             mData = New ArrayList
 
             For I = 0 To m_TablePhoneType.Rows.Count - 1
-                mArrayPhoneType = m_TablePhoneType.Rows(I).ItemArray
-                mData.Add(mArrayPhoneType)
+                mData.Add(m_TablePhoneType.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
 
@@ -1947,8 +1930,7 @@ Public Class ManageInfo
 
             For I = 0 To m_TableGroup.Rows.Count - 1
 
-                mArrayGroup = m_TableGroup.Rows(I).ItemArray
-                mData.Add(mArrayGroup)
+                mData.Add(m_TableGroup.Rows(I).ItemArray)
 
 
             Next
@@ -1958,35 +1940,30 @@ Public Class ManageInfo
             mData = New ArrayList
 
             For I = 0 To m_TableGroupType.Rows.Count - 1
-                mArrayGroupType = m_TableGroupType.Rows(I).ItemArray
-                mData.Add(mArrayGroupType)
+                mData.Add(m_TableGroupType.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
             mData = New ArrayList
 
             For I = 0 To m_TablePic.Rows.Count - 1
-                mArrayPic = m_TablePic.Rows(I).ItemArray
-                mData.Add(mArrayPic)
+                mData.Add(m_TablePic.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
             mData = New ArrayList
 
             For I = 0 To m_TablePicType.Rows.Count - 1
-                mArrayPicType = m_TablePicType.Rows(I).ItemArray
-                mData.Add(mArrayPicType)
+                mData.Add(m_TablePicType.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
 
             mData = New ArrayList
             For I = 0 To m_TableAwake.Rows.Count - 1
-                mArrayAwake = m_TableAwake.Rows(I).ItemArray
-                mData.Add(mArrayAwake)
+                mData.Add(m_TableAwake.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
             mData = New ArrayList
             For I = 0 To m_TableAffair.Rows.Count - 1
-                mArrayAffair = m_TableAffair.Rows(I).ItemArray
-                mData.Add(mArrayAffair)
+                mData.Add(m_TableAffair.Rows(I).ItemArray)
             Next
             mSerializer.Serialize(mStream, mData)
 
@@ -2031,7 +2008,7 @@ Public Class ManageInfo
     ''' wrong marker or a bad header leaves the current data untouched.
     ''' </summary>
     Public Function ReadSerializeData(ByVal mFileName As String, ByVal mPassChars As String) As Boolean
-        Dim mStream As Stream = File.OpenRead(mFileName), mCompileChars As String
+        Dim mStream As Stream = File.OpenRead(mFileName), mFilePassChars As String
         Dim mSerializer As BinaryFormatter = New BinaryFormatter()
         Dim I As Integer
         Dim mData As ArrayList
@@ -2041,7 +2018,7 @@ Public Class ManageInfo
             mData = mSerializer.Deserialize(mStream)
             mData = mSerializer.Deserialize(mStream)
             mData = mSerializer.Deserialize(mStream)
-            mCompileChars = mSerializer.Deserialize(mStream)
+            mFilePassChars = mSerializer.Deserialize(mStream)
         Catch ex As Exception
             MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
@@ -2049,7 +2026,7 @@ Public Class ManageInfo
             mStream.Close()
         End Try
         '判断标记字符
-        If mPassChars <> mCompileChars Then
+        If mPassChars <> mFilePassChars Then
             MessageBox.Show("密码不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End If
@@ -2101,7 +2078,7 @@ Public Class ManageInfo
             End If
             ' Read only to step past the marker. It runs even after a failure, and an error here
             ' goes to the outer handler.
-            mCompileChars = mSerializer.Deserialize(mStream)
+            mFilePassChars = mSerializer.Deserialize(mStream)
 
             If ReadSerializeData = True Then
                 Try
@@ -2213,7 +2190,7 @@ Public Class ManageInfo
     End Function
     '追加 可能不会使用
     Public Function ReadSerializeDataAdd(ByVal mFileName As String, ByVal mPassChars As String) As Boolean
-        Dim mStream As Stream = File.OpenRead(mFileName), mCompileChars As String
+        Dim mStream As Stream = File.OpenRead(mFileName), mFilePassChars As String
         Dim mSerializer As BinaryFormatter = New BinaryFormatter()
         Dim I, MAXID, ID As Integer
         Dim mHash As New Hashtable
@@ -2228,7 +2205,7 @@ Public Class ManageInfo
             mArray = mSerializer.Deserialize(mStream)
             mArray = mSerializer.Deserialize(mStream)
             mArray = mSerializer.Deserialize(mStream)
-            mCompileChars = mSerializer.Deserialize(mStream)
+            mFilePassChars = mSerializer.Deserialize(mStream)
         Catch ex As Exception
             MessageBox.Show("文件格式不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
@@ -2236,7 +2213,7 @@ Public Class ManageInfo
             mStream.Close()
         End Try
         '判断标记字符
-        If mPassChars <> mCompileChars Then
+        If mPassChars <> mFilePassChars Then
             MessageBox.Show("密码不正确!", "系统维护", MessageBoxButtons.OK, MessageBoxIcon.Information)
             Return False
         End If
@@ -2314,7 +2291,7 @@ Public Class ManageInfo
             End If
 
 
-            mCompileChars = mSerializer.Deserialize(mStream)
+            mFilePassChars = mSerializer.Deserialize(mStream)
             '电话类型
             If ReadSerializeDataAdd = True Then
                 Try
