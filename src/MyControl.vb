@@ -33,7 +33,7 @@ End Class
 Friend Class XPButton
     Inherits Button
 
-    Private Enum EnumRelation As Integer
+    Private Enum EnumMouseState As Integer
         不在button上 = 0
         在button上 = 1
         buttondown = 2
@@ -43,28 +43,28 @@ Friend Class XPButton
     ''' Every mouse handler below updates this state and then calls Invalidate, so OnPaint redraws
     ''' with the matching style.
     ''' </summary>
-    Private m_Button As EnumRelation
+    Private m_MouseState As EnumMouseState
 
     Public Sub New()
         MyBase.New()
-        m_Button = EnumRelation.不在button上
+        m_MouseState = EnumMouseState.不在button上
     End Sub
 
     Protected Overrides Sub OnMouseLeave(ByVal e As EventArgs)
         MyBase.OnMouseLeave(e)
-        m_Button = EnumRelation.不在button上
+        m_MouseState = EnumMouseState.不在button上
         Me.Invalidate()
     End Sub
 
     Protected Overrides Sub OnMouseEnter(ByVal e As EventArgs)
         MyBase.OnMouseEnter(e)
-        m_Button = EnumRelation.在button上
+        m_MouseState = EnumMouseState.在button上
         Me.Invalidate()
     End Sub
 
     Protected Overrides Sub OnMouseDown(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseDown(e)
-        m_Button = EnumRelation.buttondown
+        m_MouseState = EnumMouseState.buttondown
         Me.Invalidate()
     End Sub
 
@@ -74,7 +74,7 @@ Friend Class XPButton
     ''' </summary>
     Protected Overrides Sub OnMouseUp(ByVal e As System.Windows.Forms.MouseEventArgs)
         MyBase.OnMouseUp(e)
-        m_Button = EnumRelation.在button上
+        m_MouseState = EnumMouseState.在button上
         Me.Invalidate()
     End Sub
 
@@ -85,17 +85,11 @@ Friend Class XPButton
         Dim lBrush As LinearGradientBrush
         Dim LPen As Pen
         Dim lStrFormat As StringFormat
-        Dim aryPoint1(), aryPoint2() As Point
-        Dim lBrush1 As LinearGradientBrush
-        Dim LPen1 As Pen
-        Dim aryPoint11(), aryPoint22() As Point
-        Dim lBrush2 As LinearGradientBrush
-        Dim LPen2 As Pen
-        Dim aryPoint111(), aryPoint222() As Point
+        Dim aryEdge(), aryBorder() As Point
 
 
-        Select Case m_Button
-            Case EnumRelation.不在button上
+        Select Case m_MouseState
+            Case EnumMouseState.不在button上
                 lBrush = New LinearGradientBrush(rect, Color.FromArgb(246, 246, 246), Color.FromArgb(193, 193, 193), LinearGradientMode.Vertical)
                 ' A triangular blend puts the end colour at 20% of the height and fades back to
                 ' the start colour below it. For a 30 pixel high button the darkest band is at 6
@@ -103,102 +97,102 @@ Friend Class XPButton
                 lBrush.SetBlendTriangularShape(0.2)
                 e.Graphics.FillRectangle(lBrush, rect)
                 '画边框
-                ReDim aryPoint1(2)
+                ReDim aryEdge(2)
                 ' The outer border has five points because the last one repeats (0,0) to close the
                 ' rectangle.
-                ReDim aryPoint2(4)
+                ReDim aryBorder(4)
                 '外边
-                aryPoint2(0) = New Point(0, 0)
+                aryBorder(0) = New Point(0, 0)
                 ' Width - 1 keeps the line on the last pixel column; a 75 pixel wide button draws
                 ' at x = 74.
-                aryPoint2(1) = New Point(CInt(rect.Width) - 1, 0)
-                aryPoint2(2) = New Point(CInt(rect.Width) - 1, rect.Height - 1)
-                aryPoint2(3) = New Point(0, rect.Height - 1)
-                aryPoint2(4) = New Point(0, 0)
+                aryBorder(1) = New Point(CInt(rect.Width) - 1, 0)
+                aryBorder(2) = New Point(CInt(rect.Width) - 1, rect.Height - 1)
+                aryBorder(3) = New Point(0, rect.Height - 1)
+                aryBorder(4) = New Point(0, 0)
                 LPen = New Pen(Color.FromArgb(140, 140, 140), 1)
-                e.Graphics.DrawLines(LPen, aryPoint2)
+                e.Graphics.DrawLines(LPen, aryBorder)
                 '内边
                 LPen.Dispose()
                 LPen = New Pen(Color.FromArgb(200, 200, 200), 1)
                 ' Point takes Integer, so the 1.5 offsets are rounded half to even. A height of 30
                 ' gives 28.5, which becomes 28, while a width of 75 gives 73.5, which becomes 74.
-                aryPoint1(0) = New Point(1, rect.Height - 1.5)
-                aryPoint1(1) = New Point(1, 1)
-                aryPoint1(2) = New Point(rect.Width - 1.5, 1)
-                e.Graphics.DrawLines(LPen, aryPoint1)
+                aryEdge(0) = New Point(1, rect.Height - 1.5)
+                aryEdge(1) = New Point(1, 1)
+                aryEdge(2) = New Point(rect.Width - 1.5, 1)
+                e.Graphics.DrawLines(LPen, aryEdge)
                 '暗边
-                aryPoint1(0) = New Point(Me.Bounds.Width - 1.5, 1)
-                aryPoint1(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
-                aryPoint1(2) = New Point(1, Me.Bounds.Height - 1.5)
+                aryEdge(0) = New Point(Me.Bounds.Width - 1.5, 1)
+                aryEdge(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
+                aryEdge(2) = New Point(1, Me.Bounds.Height - 1.5)
                 LPen.Dispose()
                 LPen = New Pen(Color.FromArgb(120, 120, 120), 1)
-                e.Graphics.DrawLines(LPen, aryPoint1)
+                e.Graphics.DrawLines(LPen, aryEdge)
                 LPen.Dispose()
                 lBrush.Dispose()
-            Case EnumRelation.在button上
-                lBrush1 = New LinearGradientBrush(rect, Color.FromArgb(215, 225, 250), Color.FromArgb(130, 145, 193), LinearGradientMode.Vertical)
-                lBrush1.SetBlendTriangularShape(0.2)
-                e.Graphics.FillRectangle(lBrush1, rect)
+            Case EnumMouseState.在button上
+                lBrush = New LinearGradientBrush(rect, Color.FromArgb(215, 225, 250), Color.FromArgb(130, 145, 193), LinearGradientMode.Vertical)
+                lBrush.SetBlendTriangularShape(0.2)
+                e.Graphics.FillRectangle(lBrush, rect)
                 '画边框
-                ReDim aryPoint11(2)
-                ReDim aryPoint22(4)
+                ReDim aryEdge(2)
+                ReDim aryBorder(4)
                 '外边
-                aryPoint22(0) = New Point(0, 0)
-                aryPoint22(1) = New Point(rect.Width - 1, 0)
-                aryPoint22(2) = New Point(rect.Width - 1, rect.Height - 1)
-                aryPoint22(3) = New Point(0, rect.Height - 1)
-                aryPoint22(4) = New Point(0, 0)
-                LPen1 = New Pen(Color.FromArgb(140, 140, 140), 1)
-                e.Graphics.DrawLines(LPen1, aryPoint22)
+                aryBorder(0) = New Point(0, 0)
+                aryBorder(1) = New Point(rect.Width - 1, 0)
+                aryBorder(2) = New Point(rect.Width - 1, rect.Height - 1)
+                aryBorder(3) = New Point(0, rect.Height - 1)
+                aryBorder(4) = New Point(0, 0)
+                LPen = New Pen(Color.FromArgb(140, 140, 140), 1)
+                e.Graphics.DrawLines(LPen, aryBorder)
                 '内边
-                LPen1.Dispose()
-                LPen1 = New Pen(Color.FromArgb(200, 200, 200), 1)
-                aryPoint11(0) = New Point(1, rect.Height - 1.5)
-                aryPoint11(1) = New Point(1, 1)
-                aryPoint11(2) = New Point(rect.Width - 1.5, 1)
-                e.Graphics.DrawLines(LPen1, aryPoint11)
+                LPen.Dispose()
+                LPen = New Pen(Color.FromArgb(200, 200, 200), 1)
+                aryEdge(0) = New Point(1, rect.Height - 1.5)
+                aryEdge(1) = New Point(1, 1)
+                aryEdge(2) = New Point(rect.Width - 1.5, 1)
+                e.Graphics.DrawLines(LPen, aryEdge)
                 '暗边
-                aryPoint11(0) = New Point(Me.Bounds.Width - 1.5, 1)
-                aryPoint11(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
-                aryPoint11(2) = New Point(1, Me.Bounds.Height - 1.5)
-                LPen1.Dispose()
-                LPen1 = New Pen(Color.FromArgb(120, 120, 120), 1)
-                e.Graphics.DrawLines(LPen1, aryPoint11)
-                LPen1.Dispose()
-                lBrush1.Dispose()
-            Case EnumRelation.buttondown
-                lBrush2 = New LinearGradientBrush(rect, Color.FromArgb(232, 235, 255), Color.FromArgb(115, 156, 235), LinearGradientMode.Vertical)
+                aryEdge(0) = New Point(Me.Bounds.Width - 1.5, 1)
+                aryEdge(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
+                aryEdge(2) = New Point(1, Me.Bounds.Height - 1.5)
+                LPen.Dispose()
+                LPen = New Pen(Color.FromArgb(120, 120, 120), 1)
+                e.Graphics.DrawLines(LPen, aryEdge)
+                LPen.Dispose()
+                lBrush.Dispose()
+            Case EnumMouseState.buttondown
+                lBrush = New LinearGradientBrush(rect, Color.FromArgb(232, 235, 255), Color.FromArgb(115, 156, 235), LinearGradientMode.Vertical)
                 ' At 0.8 the deeper colour sits near the bottom, unlike the 0.2 used for the
                 ' normal and hover styles.
-                lBrush2.SetBlendTriangularShape(0.8)
-                e.Graphics.FillRectangle(lBrush2, rect)
+                lBrush.SetBlendTriangularShape(0.8)
+                e.Graphics.FillRectangle(lBrush, rect)
                 '画边框
-                ReDim aryPoint111(2)
-                ReDim aryPoint222(4)
+                ReDim aryEdge(2)
+                ReDim aryBorder(4)
                 '外边
-                aryPoint222(0) = New Point(0, 0)
-                aryPoint222(1) = New Point(rect.Width - 1, 0)
-                aryPoint222(2) = New Point(rect.Width - 1, rect.Height - 1)
-                aryPoint222(3) = New Point(0, rect.Height - 1)
-                aryPoint222(4) = New Point(0, 0)
-                LPen2 = New Pen(Color.FromArgb(140, 140, 140), 1)
-                e.Graphics.DrawLines(LPen2, aryPoint222)
+                aryBorder(0) = New Point(0, 0)
+                aryBorder(1) = New Point(rect.Width - 1, 0)
+                aryBorder(2) = New Point(rect.Width - 1, rect.Height - 1)
+                aryBorder(3) = New Point(0, rect.Height - 1)
+                aryBorder(4) = New Point(0, 0)
+                LPen = New Pen(Color.FromArgb(140, 140, 140), 1)
+                e.Graphics.DrawLines(LPen, aryBorder)
                 '内边
-                LPen2.Dispose()
-                LPen2 = New Pen(Color.FromArgb(120, 120, 120), 1)
-                aryPoint111(0) = New Point(1, rect.Height - 1.5)
-                aryPoint111(1) = New Point(1, 1)
-                aryPoint111(2) = New Point(rect.Width - 1.5, 1)
-                e.Graphics.DrawLines(LPen2, aryPoint111)
+                LPen.Dispose()
+                LPen = New Pen(Color.FromArgb(120, 120, 120), 1)
+                aryEdge(0) = New Point(1, rect.Height - 1.5)
+                aryEdge(1) = New Point(1, 1)
+                aryEdge(2) = New Point(rect.Width - 1.5, 1)
+                e.Graphics.DrawLines(LPen, aryEdge)
                 '暗边
-                aryPoint111(0) = New Point(Me.Bounds.Width - 1.5, 1)
-                aryPoint111(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
-                aryPoint111(2) = New Point(1, Me.Bounds.Height - 1.5)
-                LPen2.Dispose()
-                LPen2 = New Pen(Color.FromArgb(200, 200, 200), 1)
-                e.Graphics.DrawLines(LPen2, aryPoint111)
-                LPen2.Dispose()
-                lBrush2.Dispose()
+                aryEdge(0) = New Point(Me.Bounds.Width - 1.5, 1)
+                aryEdge(1) = New Point(Me.Bounds.Width - 1.5, Me.Bounds.Height - 1.5)
+                aryEdge(2) = New Point(1, Me.Bounds.Height - 1.5)
+                LPen.Dispose()
+                LPen = New Pen(Color.FromArgb(200, 200, 200), 1)
+                e.Graphics.DrawLines(LPen, aryEdge)
+                LPen.Dispose()
+                lBrush.Dispose()
         End Select
 
         ' Text is centred both ways inside the whole button rectangle in every state.
@@ -260,23 +254,22 @@ Public Class DataGridPhoneColumn
             Exit Sub
         End If
 
-        Dim rectPhone As Rectangle = bounds
         ' The background is filled before any of the checks below, so cells that exit early still
         ' show the back brush.
-        g.FillRectangle(backBrush, rectPhone)
-        Dim PhoneNumber As String = GetColumnValueAtRow(source, rowNum)
+        g.FillRectangle(backBrush, bounds)
+        Dim PhoneTypeText As String = GetColumnValueAtRow(source, rowNum)
 
-        Dim Types As EnumRelation
+        Dim PhoneType As EnumRelation
         Try
             ' Text that does not convert to Integer exits here, leaving only the background.
-            Types = CInt(PhoneNumber)
+            PhoneType = CInt(PhoneTypeText)
         Catch ex As Exception
             Exit Sub
         End Try
 
         Dim PhoneTypeStr As String
 
-        Select Case Types
+        Select Case PhoneType
             Case EnumRelation.写卡电话
                 PhoneTypeStr = "写卡电话"
             Case EnumRelation.住宅电话
@@ -295,9 +288,9 @@ Public Class DataGridPhoneColumn
             Case Else
                 PhoneTypeStr = ""
         End Select
-        If Trim(PhoneNumber).Length = 0 Then Exit Sub
+        If Trim(PhoneTypeText).Length = 0 Then Exit Sub
 
-        Dim r As New RectangleF(rectPhone.X, rectPhone.Y, rectPhone.Width, rectPhone.Height)
+        Dim r As New RectangleF(bounds.X, bounds.Y, bounds.Width, bounds.Height)
         ' Moving the text down 2 pixels and reducing the height by 2 keeps its bottom inside the
         ' cell.
         r.Offset(0, 2)
