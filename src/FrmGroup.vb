@@ -1,9 +1,9 @@
 ''' <summary>
-''' Group dialog of the contact card. _mGroupNameArray holds the group type IDs of the contact being
+''' Group dialog of the contact card. _mGroupIDArray holds the group type IDs of the contact being
 ''' edited; the card fills it on 编辑, clears it on 添加 and hands it to AddGroup on 保存.
 ''' </summary>
 Public Class FrmGroup
-    Public Shared _mGroupNameArray As New ArrayList
+    Public Shared _mGroupIDArray As New ArrayList
     ''' <summary>
     ''' The name typed on the card.
     ''' </summary>
@@ -19,14 +19,14 @@ Public Class FrmGroup
         LblName.Text = _mName
         DrataLioManageInfo.GetGroupNames(mGroups)
         For Each mName As String In mGroups
-            LstGroup.Items.Add(mName, _mGroupNameArray.Contains(DrataLioManageInfo.FindGroupIDType(mName)))
+            LstGroup.Items.Add(mName, _mGroupIDArray.Contains(DrataLioManageInfo.FindGroupIDType(mName)))
         Next
     End Sub
 
     Private Sub ButOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ButOK.Click
-        _mGroupNameArray.Clear()
+        _mGroupIDArray.Clear()
         For Each mName As String In LstGroup.CheckedItems
-            _mGroupNameArray.Add(DrataLioManageInfo.FindGroupIDType(mName))
+            _mGroupIDArray.Add(DrataLioManageInfo.FindGroupIDType(mName))
         Next
         Me.DialogResult = DialogResult.OK
     End Sub

@@ -456,9 +456,9 @@ Public Class InformationForm
 
                 FormEnable(True)
                 ParentWindow._blnIsEdit = True
-                ' A new record starts with no groups. FrmGroup._mGroupNameArray is shared with the
+                ' A new record starts with no groups. FrmGroup._mGroupIDArray is shared with the
                 ' group dialog and with save.
-                FrmGroup._mGroupNameArray.Clear()
+                FrmGroup._mGroupIDArray.Clear()
 
                 ParentWindow.OwnOption(EnumOpterate.添加信息)
             Case "编辑"
@@ -468,7 +468,7 @@ Public Class InformationForm
                 ParentWindow._blnIsEdit = True
                 ' Loads the record's current groups into the shared array, so the group dialog and
                 ' save both start from them.
-                DrataLioManageInfo.GetGroupID(FrmGroup._mGroupNameArray, DrataLioFormInfo.mID)
+                DrataLioManageInfo.GetGroupID(FrmGroup._mGroupIDArray, DrataLioFormInfo.mID)
                 ParentWindow.OwnOption(EnumOpterate.编辑信息)
             Case "删除"
                 If DrataLioFormInfo.mID <> -1 Then
@@ -493,7 +493,7 @@ Public Class InformationForm
                         DrataLioManageInfo.AddMangeInfoTable()
                 End Select
                 ' Runs after the add or edit, so it uses the mID left by that call.
-                DrataLioManageInfo.AddGroup(DrataLioFormInfo.mID, FrmGroup._mGroupNameArray)
+                DrataLioManageInfo.AddGroup(DrataLioFormInfo.mID, FrmGroup._mGroupIDArray)
                 FormEnable(False)
                 ParentWindow.OwnOption(EnumOpterate.查看信息)
                 ParentWindow.InitTreeView()

@@ -9,7 +9,7 @@ Public Class DialogTests
             mForm._InformationForm.ButClick("编辑")
             Answer(Sub(f) CType(f, FrmGroup).ButCancel.PerformClick())
             mCard.ButGroup.PerformClick()
-            Assert.Equal(2, FrmGroup._mGroupNameArray.Count)
+            Assert.Equal(2, FrmGroup._mGroupIDArray.Count)
             Answer(Sub(f)
                        Dim mGroups As CheckedListBox = CType(f, FrmGroup).LstGroup
                        Assert.Equal("星河电子", CType(f, FrmGroup).LblName.Text)

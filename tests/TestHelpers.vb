@@ -21,7 +21,7 @@ Friend Module TestHelpers
         mAnswers.Clear()
         If mTimer IsNot Nothing Then mTimer.Dispose()
         mTimer = Nothing
-        FrmGroup._mGroupNameArray.Clear()
+        FrmGroup._mGroupIDArray.Clear()
         GetType(ModMain).GetMethod("InitSystem", BindingFlags.NonPublic Or BindingFlags.Static).Invoke(Nothing, Nothing)
         Dim mForm As New MainForm
         mForm.Show()
