@@ -31,14 +31,14 @@ Partial Class InformationForm
     Friend WithEvents ComProvince As System.Windows.Forms.ComboBox
     Friend WithEvents ComCity As System.Windows.Forms.ComboBox
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents mmuRelation As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuPhoneRelation As System.Windows.Forms.ContextMenu
     Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem5 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem6 As System.Windows.Forms.MenuItem
-    Friend WithEvents mnuRelation1 As System.Windows.Forms.ContextMenu
+    Friend WithEvents mnuOtherRelation As System.Windows.Forms.ContextMenu
     Friend WithEvents MenuItem7 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem9 As System.Windows.Forms.MenuItem
@@ -120,14 +120,14 @@ Partial Class InformationForm
         Me.TxtCity = New System.Windows.Forms.TextBox()
         Me.ComProvince = New System.Windows.Forms.ComboBox()
         Me.ComCity = New System.Windows.Forms.ComboBox()
-        Me.mmuRelation = New System.Windows.Forms.ContextMenu()
+        Me.mnuPhoneRelation = New System.Windows.Forms.ContextMenu()
         Me.MenuItem1 = New System.Windows.Forms.MenuItem()
         Me.MenuItem2 = New System.Windows.Forms.MenuItem()
         Me.MenuItem3 = New System.Windows.Forms.MenuItem()
         Me.MenuItem4 = New System.Windows.Forms.MenuItem()
         Me.MenuItem5 = New System.Windows.Forms.MenuItem()
         Me.MenuItem6 = New System.Windows.Forms.MenuItem()
-        Me.mnuRelation1 = New System.Windows.Forms.ContextMenu()
+        Me.mnuOtherRelation = New System.Windows.Forms.ContextMenu()
         Me.MenuItem7 = New System.Windows.Forms.MenuItem()
         Me.MenuItem8 = New System.Windows.Forms.MenuItem()
         Me.MenuItem9 = New System.Windows.Forms.MenuItem()
@@ -618,9 +618,9 @@ Partial Class InformationForm
         Me.ComCity.Size = New System.Drawing.Size(87, 20)
         Me.ComCity.TabIndex = 49
         '
-        'mmuRelation
+        'mnuPhoneRelation
         '
-        Me.mmuRelation.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem2, Me.MenuItem3, Me.MenuItem4, Me.MenuItem5, Me.MenuItem6})
+        Me.mnuPhoneRelation.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem1, Me.MenuItem2, Me.MenuItem3, Me.MenuItem4, Me.MenuItem5, Me.MenuItem6})
         '
         'MenuItem1
         '
@@ -652,9 +652,9 @@ Partial Class InformationForm
         Me.MenuItem6.Index = 5
         Me.MenuItem6.Text = "公司电话"
         '
-        'mnuRelation1
+        'mnuOtherRelation
         '
-        Me.mnuRelation1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem7, Me.MenuItem8, Me.MenuItem9, Me.MenuItem10, Me.MenuItem11})
+        Me.mnuOtherRelation.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.MenuItem7, Me.MenuItem8, Me.MenuItem9, Me.MenuItem10, Me.MenuItem11})
         '
         'MenuItem7
         '

@@ -23,11 +23,11 @@ Public Class InformationForm
     End Sub
 
     Private Sub Information_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim sgadbar, i As Integer
+        Dim mAdBarNo, i As Integer
         If DrataLioState.curLinkInternet Then
             ' Picks a whole number from 1 to 10. For example, Rnd = 0.37 gives Int(4.7) = 4.
-            sgadbar = Int((10 * Rnd()) + 1)
-            AxShockwaveFlash1.Movie = "http://www.adserver.example/flash/adbar" & sgadbar.ToString() & ".swf"
+            mAdBarNo = Int((10 * Rnd()) + 1)
+            AxShockwaveFlash1.Movie = "http://www.adserver.example/flash/adbar" & mAdBarNo.ToString() & ".swf"
         Else
             If File.Exists(DrataLioState.sysPath & "\adbar1.swf") Then _
             AxShockwaveFlash1.Movie = DrataLioState.sysPath & "\adbar1.swf"
@@ -202,27 +202,24 @@ Public Class InformationForm
         Dim but As Button
         Dim menuItemObj As MenuItem
         Dim vPos As Point
-        Dim sPos As Size
         Dim i As Integer
         '选择按钮可能扩展到的属性
         but = CType(sender, Button)
         '设定目前所有的选择为可选择的
-        For Each menuItemObj In mmuRelation.MenuItems
+        For Each menuItemObj In mnuPhoneRelation.MenuItems
             menuItemObj.Enabled = True
         Next
         '将已经选择的机能移除
         For i = 0 To conPhones - 1
             ' Disables every relation already used by a phone slot, so one field cannot appear in
-            ' both slots. The enum value minus 2 must be a valid index into this six-item menu.
-            mmuRelation.MenuItems(DrataLioRelations(i) - 2).Enabled = False
+            ' both slots. The menu lists the relations in enum order, from 移动电话主.
+            mnuPhoneRelation.MenuItems(DrataLioRelations(i) - EnumRelation.移动电话主).Enabled = False
         Next i
         '设定要显示的位置
-        sPos = but.Size
         ' Opens the menu at the button's lower-right corner.
-        vPos.X = sPos.Width
-        sPos = but.Size
-        vPos.Y = sPos.Height
-        mmuRelation.Show(but, vPos)
+        vPos.X = but.Width
+        vPos.Y = but.Height
+        mnuPhoneRelation.Show(but, vPos)
     End Sub
 
     Private Sub MenuItem1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem1.Click, MenuItem2.Click, MenuItem3.Click, MenuItem4.Click, MenuItem5.Click, MenuItem6.Click
@@ -232,15 +229,14 @@ Public Class InformationForm
         Dim but As Button
         Dim mItem As MenuItem
         Dim mRelation As EnumRelation
-        Dim mTxt, mName, mBName As String
+        Dim mTxt, mName As String
         '选择按钮可能扩展到的属性
         mItem = CType(sender, MenuItem)
         ' The untrimmed text becomes the button caption. The trimmed text must equal one of the
         ' Case labels below.
         mName = mItem.Text
-        mBName = Trim(mItem.Text)
 
-        Select Case mBName
+        Select Case Trim(mItem.Text)
             Case "移动电话(主)"
                 mRelation = EnumRelation.移动电话主
                 mTxt = DrataLioFormInfo.mMobilePhoneMain
@@ -281,27 +277,24 @@ Public Class InformationForm
         Dim but As Button
         Dim menuItemObj As MenuItem
         Dim vPos As Point
-        Dim sPos As Size
         Dim i As Integer
         '选择按钮可能扩展到的属性
         but = CType(sender, Button)
 
         '设定目前所有的选择为可选择的
-        For Each menuItemObj In mnuRelation1.MenuItems
+        For Each menuItemObj In mnuOtherRelation.MenuItems
             menuItemObj.Enabled = True
         Next
         '将已经选择的机能移除
         For i = conPhones To conPhones + conOtherAddrs - 1
-            ' Same rule as the phone menu, using offset 8 into the five-item menu.
-            mnuRelation1.MenuItems(DrataLioRelations(i) - 8).Enabled = False
+            ' Same rule as the phone menu; this one starts at 电子邮件.
+            mnuOtherRelation.MenuItems(DrataLioRelations(i) - EnumRelation.电子邮件).Enabled = False
         Next i
 
         '设定要显示的位置
-        sPos = but.Size
-        vPos.X = sPos.Width
-        sPos = but.Size
-        vPos.Y = sPos.Height
-        mnuRelation1.Show(but, vPos)
+        vPos.X = but.Width
+        vPos.Y = but.Height
+        mnuOtherRelation.Show(but, vPos)
     End Sub
 
     Private Sub MenuItem7_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItem8.Click, MenuItem7.Click, MenuItem9.Click, MenuItem10.Click, MenuItem11.Click
@@ -370,7 +363,7 @@ Public Class InformationForm
 #Region "事件函数"
     Private Sub ComProvince_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComProvince.SelectedIndexChanged
         Dim i, mProvincePos As Integer
-        Dim CArr As ArrayList
+        Dim mCityEntry As ArrayList
         Dim mCitys As ArrayList
         mProvincePos = ComProvince.SelectedIndex
         ComCity.Items.Clear()
@@ -378,8 +371,8 @@ Public Class InformationForm
         If mProvincePos <> -1 Then
             mCitys = DrataLioCityInfo.DrataLioCity(mProvincePos)
             For i = 0 To mCitys.Count - 1
-                CArr = mCitys.Item(i)
-                ComCity.Items.Add(CArr(0))
+                mCityEntry = mCitys.Item(i)
+                ComCity.Items.Add(mCityEntry(0))
             Next
             TxtProvince.Text = ComProvince.Text
         End If
@@ -389,7 +382,7 @@ Public Class InformationForm
     Private Sub ComCity_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComCity.SelectedIndexChanged
         Dim mProvincePos As Integer
         Dim mCityPos As Integer
-        Dim CArr As ArrayList
+        Dim mCityEntry As ArrayList
         Dim mCitys As ArrayList
 
         mProvincePos = ComProvince.SelectedIndex
@@ -399,9 +392,9 @@ Public Class InformationForm
         mCitys = DrataLioCityInfo.DrataLioCity(mProvincePos)
         ' Each city entry is an ArrayList of name (0) and post code (1). Picking a city overwrites
         ' the post code.
-        CArr = mCitys.Item(mCityPos)
+        mCityEntry = mCitys.Item(mCityPos)
         TxtCity.Text = ComCity.Text
-        TxtPostCode.Text = CArr(1)
+        TxtPostCode.Text = mCityEntry(1)
     End Sub
 
 #End Region
