@@ -37,8 +37,8 @@ Module ModMain
         Call InitSystem()
 
         ' InitSystem runs first so the form sees the state already filled.
-        Dim Form As New MainForm
-        Application.Run(Form)
+        Dim mMainForm As New MainForm
+        Application.Run(mMainForm)
 
     End Sub
 
@@ -66,12 +66,12 @@ Module ModMain
         DrataLioState.sysPath = Path.GetDirectoryName(exepath)
 
         Dim Key As RegistryKey
-        Dim Key1 As RegistryKey
+        Dim QQKey As RegistryKey
         Try
             Key = Registry.LocalMachine.OpenSubKey("SOFTWARE", False)
-            Key1 = Key.OpenSubKey("腾讯QQ", False)
+            QQKey = Key.OpenSubKey("腾讯QQ", False)
             '获取QQ路径的注册表信息
-            DrataLioState.QQPath = Key1.GetValue("Install", "")
+            DrataLioState.QQPath = QQKey.GetValue("Install", "")
         Catch ex As Exception
             DrataLioState.QQPath = ""
         Finally
@@ -93,8 +93,7 @@ Module ModMain
 
 
         '初始化城市信息
-        Dim CityInfors As New stuCityInfo
-        DrataLioCityInfo = CityInfors
+        DrataLioCityInfo = New stuCityInfo
         DrataLioRelations(0) = EnumRelation.移动电话主
         DrataLioRelations(1) = EnumRelation.公司电话主
         DrataLioRelations(2) = EnumRelation.电子邮件
@@ -154,8 +153,8 @@ Public Class clsLogFile
     Public Sub WriteFile(ByVal input As String)
         Dim objStreamWriter As StreamWriter
         '创建文件流
-        Dim aryStream As New IO.FileStream(Me._mFileName, FileMode.OpenOrCreate, FileAccess.ReadWrite)
-        objStreamWriter = New StreamWriter(aryStream)
+        Dim objFileStream As New IO.FileStream(Me._mFileName, FileMode.OpenOrCreate, FileAccess.ReadWrite)
+        objStreamWriter = New StreamWriter(objFileStream)
 
         ' 将指针设到文件的最后
         objStreamWriter.BaseStream.Seek(0, SeekOrigin.End)        ' Move to end of the file.

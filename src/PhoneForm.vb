@@ -29,11 +29,11 @@ Public Class PhoneForm
     Public Sub ButPhoneClick(ByVal mButName As String)
         Select Case mButName
             Case "添加电话"
-                Dim FrmOther As New FrmOther
-                FrmOther._mEditPhone = "添加电话号码"
-                FrmOther._mName = ""
-                FrmOther._mPhone = ""
-                FrmOther.ShowDialog()
+                Dim mFrmOther As New FrmOther
+                mFrmOther._mEditPhone = "添加电话号码"
+                mFrmOther._mName = ""
+                mFrmOther._mPhone = ""
+                mFrmOther.ShowDialog()
                 ' The edited flag is set whatever the dialog returns.
                 ParentWindow._blnIsEdit = True
             Case "编辑电话"
@@ -41,11 +41,11 @@ Public Class PhoneForm
                 ' Editing only runs for a positive ID, while deleting accepts any ID other than
                 ' -1.
                 If DrataLioPhone.mID > 0 Then
-                    Dim FrmOther As New FrmOther
-                    FrmOther._mEditPhone = "编辑电话号码"
-                    FrmOther._mName = DrataLioPhone.mName
-                    FrmOther._mPhone = DrataLioPhone.mPhone
-                    FrmOther.ShowDialog()
+                    Dim mFrmOther As New FrmOther
+                    mFrmOther._mEditPhone = "编辑电话号码"
+                    mFrmOther._mName = DrataLioPhone.mName
+                    mFrmOther._mPhone = DrataLioPhone.mPhone
+                    mFrmOther.ShowDialog()
 
                     ParentWindow._blnIsEdit = True
                 End If
@@ -92,9 +92,9 @@ Public Class PhoneForm
 
     Private Sub InitPhoneGrid()
         Dim colStyle As DataGridTextBoxColumn
-        Dim tbpst As New DataGridTableStyle
+        Dim mTableStyle As New DataGridTableStyle
         DataGrid1.SetDataBinding(DrataLioManageInfo.m_TablePhone, "")
-        tbpst.MappingName = "Phone"
+        mTableStyle.MappingName = "Phone"
         colStyle = New DataGridTextBoxColumn
         With colStyle
             .HeaderText = "ID"
@@ -103,7 +103,7 @@ Public Class PhoneForm
             ' A width of 0 hides the ID from users, but OnChangedGrid still reads it.
             .Width = 0
         End With
-        tbpst.GridColumnStyles.Add(colStyle)
+        mTableStyle.GridColumnStyles.Add(colStyle)
         colStyle = New DataGridTextBoxColumn
         With colStyle
             .HeaderText = "姓名"
@@ -112,7 +112,7 @@ Public Class PhoneForm
             .Width = 300
         End With
         colStyle.TextBox.Enabled = False
-        tbpst.GridColumnStyles.Add(colStyle)
+        mTableStyle.GridColumnStyles.Add(colStyle)
         colStyle = New DataGridTextBoxColumn
         With colStyle
             .HeaderText = "写卡号码"
@@ -121,7 +121,7 @@ Public Class PhoneForm
             .Width = 250
         End With
         colStyle.TextBox.Enabled = False
-        tbpst.GridColumnStyles.Add(colStyle)
+        mTableStyle.GridColumnStyles.Add(colStyle)
         colStyle = New DataGridPhoneColumn
         With colStyle
             .HeaderText = "类型"
@@ -130,9 +130,9 @@ Public Class PhoneForm
             .Width = 100
         End With
         colStyle.TextBox.Enabled = False
-        tbpst.GridColumnStyles.Add(colStyle)
+        mTableStyle.GridColumnStyles.Add(colStyle)
         DataGrid1.TableStyles.Clear()
-        DataGrid1.TableStyles.Add(tbpst)
+        DataGrid1.TableStyles.Add(mTableStyle)
     End Sub
 
     Public Sub NewDataSet()

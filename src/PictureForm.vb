@@ -69,10 +69,10 @@ Public Class PictureForm
 
   Private Sub InitPicGrid()
     Dim colStyle As DataGridTextBoxColumn
-    Dim ts3 As New DataGridTableStyle()
+    Dim mTableStyle As New DataGridTableStyle()
     DataGrid3.SetDataBinding(DrataLioManageInfo.m_TablePic, "")
     ' The style only applies if this matches the TableName of m_TablePic.
-    ts3.MappingName = "Pic"
+    mTableStyle.MappingName = "Pic"
     colStyle = New DataGridTextBoxColumn()
     With colStyle
       .HeaderText = "ID"
@@ -81,7 +81,7 @@ Public Class PictureForm
       ' Width 0 hides the ID but keeps it at column index 0, which OnChangedGrid reads.
       .Width = 0
     End With
-    ts3.GridColumnStyles.Add(colStyle)
+    mTableStyle.GridColumnStyles.Add(colStyle)
     colStyle = New DataGridTextBoxColumn()
     With colStyle
       .HeaderText = "路径"
@@ -90,7 +90,7 @@ Public Class PictureForm
       .Width = 110
     End With
     colStyle.TextBox.Enabled = False
-    ts3.GridColumnStyles.Add(colStyle)
+    mTableStyle.GridColumnStyles.Add(colStyle)
     colStyle = New DataGridTextBoxColumn()
     With colStyle
       .HeaderText = "时间"
@@ -99,7 +99,7 @@ Public Class PictureForm
       .Width = 108
     End With
     colStyle.TextBox.Enabled = False
-    ts3.GridColumnStyles.Add(colStyle)
+    mTableStyle.GridColumnStyles.Add(colStyle)
     colStyle = New DataGridTextBoxColumn()
     With colStyle
       .HeaderText = "说明"
@@ -108,9 +108,9 @@ Public Class PictureForm
       .Width = 80
     End With
     colStyle.TextBox.Enabled = False
-    ts3.GridColumnStyles.Add(colStyle)
+    mTableStyle.GridColumnStyles.Add(colStyle)
     DataGrid3.TableStyles.Clear()
-    DataGrid3.TableStyles.Add(ts3)
+    DataGrid3.TableStyles.Add(mTableStyle)
     DataGrid3.Refresh()
     DataGrid3.ReadOnly = True
   End Sub
@@ -118,7 +118,7 @@ Public Class PictureForm
   Public Sub ButClick(ByVal mButName As String)
     Select Case mButName
       Case "添加"
-        ParentWindow.OwnOption((EnumOpterate.添加图片))
+        ParentWindow.OwnOption(EnumOpterate.添加图片)
         DrataLioPic.Init()
         DrataLioFormInfo.Init()
         ReadToForm()
@@ -143,7 +143,7 @@ Public Class PictureForm
             ' current row.
             OnChangedGrid()
             ParentWindow._blnIsEdit = True
-            DrataLioOperate = (EnumOpterate.查看图片)
+            DrataLioOperate = EnumOpterate.查看图片
             FormEnable(False)
           End If
         End If
@@ -151,9 +151,9 @@ Public Class PictureForm
         WriteToData()
         ' Any operation other than add or edit writes nothing to the table.
         Select Case DrataLioOperate
-          Case (EnumOpterate.编辑图片)
+          Case EnumOpterate.编辑图片
             DrataLioManageInfo.EditPic()
-          Case (EnumOpterate.添加图片)
+          Case EnumOpterate.添加图片
             DrataLioManageInfo.AddPic()
         End Select
         FormEnable(False)

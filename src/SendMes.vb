@@ -72,24 +72,24 @@ Public Class SendMes
     Private Sub XpButton1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles XpButton1.Click
         '取网关列表
         '先清空列表中数据
-        Dim ss, s() As String
-        Dim k As Integer
-        Dim rStr As String
-        ss = GetGatewayList()
+        Dim curGatewayString, listGateway() As String
+        Dim i As Integer
+        Dim curCharCount As String
+        curGatewayString = GetGatewayList()
         ' The list holds one gateway per CRLF-separated line. A trailing CRLF adds an empty last
         ' item.
-        s = Split(ss, vbCrLf)
+        listGateway = Split(curGatewayString, vbCrLf)
         cmbGateway.Items.Clear()
-        For k = 0 To s.Length - 1
-            cmbGateway.Items.Add(s(k))
-        Next k
+        For i = 0 To listGateway.Length - 1
+            cmbGateway.Items.Add(listGateway(i))
+        Next i
         ' This restores the saved gateway after Clear. With DropDownList, it only selects
         ' something if an item matches.
         cmbGateway.Text = DrataLioSystemPara.curMesGateWay '我记住这个网管信息的 :P
 
         If Not DrataLioSystemPara.curMesGateWay Is Nothing AndAlso DrataLioSystemPara.curMesGateWay.Length > 3 Then
-            rStr = DrataLioSystemPara.curMesGateWay.Substring(DrataLioSystemPara.curMesGateWay.Length - 3)
-            lblError.Text = "单条最大字符数:" & rStr
+            curCharCount = DrataLioSystemPara.curMesGateWay.Substring(DrataLioSystemPara.curMesGateWay.Length - 3)
+            lblError.Text = "单条最大字符数:" & curCharCount
         End If
     End Sub
 
@@ -140,11 +140,11 @@ Public Class SendMes
     End Sub
 
     Private Sub cmbGateway_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbGateway.SelectedIndexChanged
-        Dim s As String = cmbGateway.Text
-        Dim rStr As String
-        If Not s = "" Then
-            rStr = Strings.Right(s, 3)
-            lblError.Text = "单条最大字符数:" & rStr
+        Dim tmpGateway As String = cmbGateway.Text
+        Dim curCharCount As String
+        If Not tmpGateway = "" Then
+            curCharCount = Strings.Right(tmpGateway, 3)
+            lblError.Text = "单条最大字符数:" & curCharCount
         End If
     End Sub
 
