@@ -1060,7 +1060,7 @@ Public Class ManageInfo
         '获取分组内的联系人名
 
         Dim drs As DataRow()
-        Dim mMangeHash As New Hashtable, mRowArray As New ArrayList
+        Dim mMangeHash As New Hashtable
         Dim I, mIDGroupType, mIDMange, mIndex As Integer
         Dim mMangeName As String
         mMangeArray.Clear()

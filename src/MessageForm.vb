@@ -74,9 +74,9 @@ Public Class MessageForm
                 OnChangedGrid()
                 ' A reply needs the selected message's phone number. Without one, nothing opens.
                 If DrataLioMes.mPhone <> "" Then
-                    Dim mMes As SendMes = New SendMes
-                    mMes._mPhone = DrataLioMes.mPhone
-                    mMes.ShowDialog()
+                    Dim FrmSendMes As SendMes = New SendMes
+                    FrmSendMes._mPhone = DrataLioMes.mPhone
+                    FrmSendMes.ShowDialog()
                 End If
 
             Case "写手机卡"
